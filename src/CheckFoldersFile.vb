@@ -190,7 +190,7 @@ Public Class CheckFoldersFile
 
     End Function
 
-    Public Function ErrorImages() As Dictionary(Of String, Image)
+    Public Function ErrorImages() As Dictionary(Of String, Image) Implements IChecker.ErrorImages
         Dim CheckImages As New Dictionary(Of String, Image)
         CheckImages.Add("STDR_folder", My.Resources.OpenFolder)
         CheckImages.Add("STDR_file", My.Resources.Dwg)

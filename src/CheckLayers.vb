@@ -229,7 +229,7 @@ Public Class CheckLayers
         End Get
     End Property
 
-    Public Function ErrorImages() As Dictionary(Of String, Image)
+    Public Function ErrorImages() As Dictionary(Of String, Image) Implements IChecker.ErrorImages
         Dim CheckImages As New Dictionary(Of String, Image)
         CheckImages.Add("STDR_layer", My.Resources.CheckLayer)
         Return CheckImages

@@ -91,7 +91,7 @@ Public Class TitleBlockOptions
     ''' Edit and Delete stay off until a row is selected. The selection handlers enable them only
     ''' while IcanEdit is set.
     ''' </summary>
-    Public Sub AllowEdit()
+    Public Sub AllowEdit() Implements IOptions.AllowEdit
         Me.lstNames.Enabled = True
         Me.lstAttributes.Enabled = True
 
@@ -108,7 +108,7 @@ Public Class TitleBlockOptions
 
         IcanEdit = True
     End Sub
-    Public Sub ClearEdit()
+    Public Sub ClearEdit() Implements IOptions.ClearEdit
         Me.lstNames.Enabled = True
         Me.lstAttributes.Enabled = True
 
@@ -216,7 +216,7 @@ Public Class TitleBlockOptions
     Private Sub cmdEditName_Click(sender As Object, e As EventArgs) Handles cmdEditName.Click
         ' Launch dialog to edit the selected title block
         If Me.lstNames.SelectedItems.Count > 0 Then
-            Dim form As New TBLockNameForm(Me.lstNames.SelectedItems(0).Text, Me.lstNames.SelectedItems(0).SubItems(1).Text)
+            Dim form As New TBLockNameForm(Me.lstNames.SelectedItems(0).Text, If(Me.lstNames.SelectedItems(0).SubItems.Count > 1, Me.lstNames.SelectedItems(0).SubItems(1).Text, ""))
             If form.ShowDialog(Me) = DialogResult.OK Then
                 Me.lstNames.SelectedItems(0).Text = form.TBlockName
             End If
