@@ -115,6 +115,7 @@ Public Class CheckLineTypes
                     obj.Erase()
                     transaction.Commit()
                     checkError.Description = "Linetype  has been erased."
+                    checkError.Solved = SolvedState.Solved
                 Catch ex As Autodesk.AutoCAD.Runtime.Exception
                     checkError.Solved = SolvedState.Failed
                     checkError.Description = "Invalid line type" & vbNewLine & vbNewLine & "Cannot remove line type  in use."
