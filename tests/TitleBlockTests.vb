@@ -1,0 +1,134 @@
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports CADChecker.CcMl
+Imports CADChecker.StandardChecker
+
+Public Class TitleBlockTests
+    Private ReadOnly Standards As XElement =
+        <CADCheckerOptions>
+            <Options module="Title Block">
+                <Names><Name layoutname="Sheet A">TB_A1</Name></Names>
+                <Attributes>
+                    <Attribute description="Drawing number" required="Yes" matchName="Yes">DWGNO</Attribute>
+                    <Attribute description="Title" required="Yes" matchName="No">TITLE</Attribute>
+                    <Attribute description="Drawn by" required="No" matchName="No">DRAWN</Attribute>
+                </Attributes>
+            </Options>
+            <TitleBlockValues>
+                <TitleBlockValue tag="Drawing Number" value="DWGNO"/>
+                <TitleBlockValue tag="Checked By" value="CHECKED"/>
+            </TitleBlockValues>
+        </CADCheckerOptions>
+
+    Private Function Drawing(Optional scale As String = "1:50 1:100", Optional blocks As Integer = 1) As Database
+        Return OpenDrawing(<Drawing name="C:\P\1234\A-101.dwg">
+                               <Block name="TB_A1"/>
+                               <Layout name="Layout1">
+                                   <%= From i In Enumerable.Range(1, blocks) Select
+                                       <BlockReference name="TB_A1">
+                                           <Attribute tag="DWGNO">A-100</Attribute>
+                                           <Attribute tag="TITLE"></Attribute>
+                                           <Attribute tag="DRAWN"></Attribute>
+                                           <Attribute tag="SCALE"><%= scale %></Attribute>
+                                       </BlockReference> %>
+                                   <Viewport height="200" viewHeight="10000"/>
+                                   <Viewport height="100" viewHeight="2000"/>
+                                   <Viewport height="100" viewHeight="3333"/>
+                               </Layout>
+                               <Layout name="Layout2"/>
+                           </Drawing>)
+    End Function
+
+    Private Function Attribute(tag As String) As AttributeReference
+        Using tr = HostApplicationServices.WorkingDatabase.TransactionManager.StartTransaction()
+            Dim br = EntitiesOf("Layout1").OfType(Of BlockReference).First()
+            Return br.AttributeCollection.Cast(Of ObjectId).Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), AttributeReference)).First(Function(a) a.Tag = tag)
+        End Using
+    End Function
+
+    <Fact>
+    Public Sub CheckReportsAttributesTheDrawingNameAndViewportScales()
+        Drawing()
+        Dim errors = RunCheck(Loaded(Of CheckTitleBlock)(Standards), "Layout1")
+        Assert.Equal({"Drawing Name not matching attribute.", "Attribute value not set - TITLE",
+                      "Viewport scale not listed 1:20", "Invalid viewport scale found 1:33"}, Definitions(errors))
+        Assert.Equal(CheckResult.HasErrors, LastResult)
+        Assert.Equal({"Set Filename Value"}, errors(0).Solvers)
+        Assert.Equal({"Set Attribute Value"}, errors(1).Solvers)
+        Assert.Equal("1:50 1:100", errors(2).User1)
+    End Sub
+
+    <Fact>
+    Public Sub TheNumberOfTitleBlocksAndTheScaleTextDecideWhatIsChecked()
+        Drawing()
+        Dim checker = Loaded(Of CheckTitleBlock)(Standards)
+        Dim missing = RunCheck(checker, "Layout2").Single()
+        Assert.Equal("Title block not found", missing.Definition)
+        Assert.Equal("Layout2", missing.Layout)
+
+        Drawing(blocks:=2)
+        Assert.Equal({"Multiple Title blocks"}, Definitions(RunCheck(checker, "Layout1")))
+
+        Drawing(scale:="")
+        Dim blank = RunCheck(checker, "Layout1")
+        Assert.Equal("Scale value not set.", blank.Last().Definition)
+        Assert.Null(blank.Last().Solvers)
+
+        Drawing(scale:="As Shown")
+        Assert.DoesNotContain(RunCheck(checker, "Layout1"), Function(e) e.Definition.Contains("viewport"))
+    End Sub
+
+    <Fact>
+    Public Sub SolversSetTheAttributesTheViewportScaleAndTheLayoutName()
+        Dim db = Drawing()
+        Dim checker = Loaded(Of CheckTitleBlock)(Standards)
+        Dim errors = RunCheck(checker, "Layout1")
+
+        checker.Solve(errors(0), "Set Filename Value")
+        Using New Answers(Sub(f)
+                              AllControls(f).OfType(Of TextBox).First().Text = "Ground floor"
+                              ClickText(f, "OK")
+                          End Sub)
+            checker.Solve(errors(1), "Set Attribute Value")
+        End Using
+        Using New Answers(Sub(f)
+                              Find(Of ComboBox)(f, "cmbScales").SelectedIndex = 1
+                              Click(f, "btnChange")
+                          End Sub)
+            checker.Solve(errors(2), "Change Viewport Size")
+        End Using
+
+        Assert.All(errors.Take(3), Sub(e) Assert.Equal(SolvedState.Solved, e.Solved))
+        Assert.Equal("A-101", Attribute("DWGNO").TextString)
+        Assert.Equal("Ground floor", Attribute("TITLE").TextString)
+        Assert.Equal(10000, EntitiesOf("Layout1").OfType(Of Viewport)().ElementAt(1).ViewHeight)
+        Assert.Equal({"Invalid viewport scale found 1:33"}, Definitions(RunCheck(checker, "Layout1")))
+
+        ' No check offers Rename Layout: the host reaches it by name on the title block's error.
+        Dim rename As New CheckError(checker, "Incorrect layout name", "STDR_TitleBlock", "Incorrect layout name", "", "Layout1")
+        rename.ObjectId = EntitiesOf("Layout1").OfType(Of BlockReference)().First().ObjectId
+        checker.Solve(rename, "Rename Layout")
+        Assert.Equal(SolvedState.Solved, rename.Solved)
+        Assert.NotNull(EntitiesOf("Sheet A"))
+    End Sub
+
+    <Fact>
+    Public Sub CancelledSolverDialogsLeaveTheDrawingAsItWas()
+        Drawing()
+        Dim checker = Loaded(Of CheckTitleBlock)(Standards)
+        Dim errors = RunCheck(checker, "Layout1")
+        Using New Answers(Sub(f) ClickText(f, "Cancel"), Sub(f) Click(f, "btnCancel"))
+            checker.Solve(errors(1), "Set Attribute Value")
+            checker.Solve(errors(2), "Change Viewport Size")
+        End Using
+        Assert.Equal(SolvedState.Possible, errors(1).Solved)
+        Assert.Equal("", Attribute("TITLE").TextString)
+        Assert.Equal(2000, EntitiesOf("Layout1").OfType(Of Viewport)().ElementAt(1).ViewHeight)
+    End Sub
+
+    <Fact>
+    Public Sub ReportGivesAnAttribForEachConfiguredValueOnTheTitleBlock()
+        Drawing()
+        Dim report = Loaded(Of CheckTitleBlock)(Standards).Report(New CheckOptions With {.Layout = "Layout1"}, New XDocument(Standards), "", "")
+        Assert.Equal(<Report><Attrib TitleTag="Drawing Number" TitleValue="A-100"/></Report>.ToString(), report.ToString())
+    End Sub
+End Class
