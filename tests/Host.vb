@@ -131,7 +131,8 @@ Friend Module Host
                 Unexpected += 1
                 dialog.DialogResult = DialogResult.Cancel
             Else
-                mSteps.Dequeue()(dialog)
+                ' Run after this tick, so that a dialog the step opens does not hold the timer.
+                dialog.BeginInvoke(mSteps.Dequeue(), dialog)
             End If
         End Sub
 
