@@ -1,0 +1,107 @@
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports CADChecker.CcMl
+Imports CADChecker.StandardChecker
+
+Public Class TextTests
+    Private ReadOnly Standards As XElement =
+        <CADCheckerOptions>
+            <Options module="Title Block"><Names><Name>TB_A1</Name></Names></Options>
+            <Options module="Text">
+                <TextHeights><TextHeight>2.5</TextHeight><TextHeight>3.5</TextHeight></TextHeights>
+                <TextWidths><TextWidth>1</TextWidth><TextWidth>0.8</TextWidth></TextWidths>
+                <TextStyles><TextStyle>ROMANS</TextStyle><TextStyle>MISSING</TextStyle></TextStyles>
+                <TextFonts><TextFont>arial</TextFont></TextFonts>
+            </Options>
+        </CADCheckerOptions>
+
+    Private Function Drawing() As Database
+        Return OpenDrawing(<Drawing name="C:\P\1234\A-101.dwg">
+                               <TextStyle name="ROMANS"/>
+                               <TextStyle name="OTHER"/>
+                               <Block name="TB_A1"/>
+                               <Layout name="Model">
+                                   <DBText height="125" style="ROMANS">2.5 at 1:50</DBText>
+                                   <DBText height="350" style="ROMANS">3.5 at 1:100</DBText>
+                                   <DBText height="100" widthFactor="0.7" style="OTHER">wrong</DBText>
+                                   <MText height="125" style="ROMANS">{\Farial|c0;\W0.8;x \Ftimes|c0;\W0.7;y}</MText>
+                               </Layout>
+                               <Layout name="Layout1">
+                                   <BlockReference name="TB_A1"><Attribute tag="SCALE">1:50 1:100</Attribute></BlockReference>
+                                   <DBText height="2.5" style="ROMANS">paper</DBText>
+                                   <DBText height="125" style="ROMANS">paper, too high</DBText>
+                               </Layout>
+                           </Drawing>)
+    End Function
+
+    <Fact>
+    Public Sub CheckFlagsStylesHeightsWidthsAndFontsWithModelHeightsScaled()
+        Drawing()
+        Dim errors = RunCheck(Loaded(Of CheckTextDimensions)(Standards), "Layout1")
+        Assert.Equal({"Invalid text style - OTHER", "Invalid text height - 100", "Invalid text width - 0.7",
+                      "Invalid text width - 0.7000", "Invalid text font - times", "Invalid text height - 125"}, Definitions(errors))
+        Assert.Equal({"ModelSpace", "ModelSpace", "ModelSpace", "ModelSpace", "ModelSpace", "Layout1"}, errors.Select(Function(e) e.Layout))
+        Assert.All(errors, Sub(e) Assert.Equal("text", e.ErrorType))
+        Assert.Equal({"Change Text Style"}, errors(0).Solvers)
+        Assert.Equal({"Change Text Height"}, errors(1).Solvers)
+        Assert.Equal("1:50,1:100", errors(1).User1)
+        Assert.Equal({"Change Text Width"}, errors(2).Solvers)
+        Assert.Empty(errors(4).Solvers)
+        Assert.Null(errors(5).User1)
+    End Sub
+
+    <Fact>
+    Public Sub ModelHeightsAreScaledOnlyWhenTheLayoutHasATitleBlock()
+        Drawing()
+        Dim errors = RunCheck(Loaded(Of CheckTextDimensions)(Standards), "Layout2")
+        Assert.Equal({"Invalid text height - 125", "Invalid text height - 350", "Invalid text height - 100"},
+                     Definitions(errors).Where(Function(d) d.Contains("height")).Take(3))
+    End Sub
+
+    <Fact>
+    Public Sub TheMaximumEndsTheScanOfEachSpace()
+        Drawing()
+        Dim errors = RunCheck(Loaded(Of CheckTextDimensions)(Standards), "Layout1", maximum:=1)
+        Assert.Equal({"Invalid text style - OTHER", "Invalid text height - 125"}, Definitions(errors))
+    End Sub
+
+    <Fact>
+    Public Sub SolversWriteTheValuePickedAndTheErrorsGo()
+        Drawing()
+        Dim checker = Loaded(Of CheckTextDimensions)(Standards)
+        Dim errors = RunCheck(checker, "Layout1")
+        Dim pick = Function(value As String) CType(Sub(f As Form)
+                                                       Find(Of ComboBox)(f, "cmbTextValues").SelectedItem = value
+                                                       Click(f, "btnChange")
+                                                   End Sub, Action(Of Form))
+        Using New Answers(pick("ROMANS"), pick("250"), pick("1"), pick("0.8"))
+            checker.Solve(errors(0), "Change Text Style")
+            checker.Solve(errors(1), "Change Text Height")
+            checker.Solve(errors(2), "Change Text Width")
+            checker.Solve(errors(3), "Change Text Width")
+        End Using
+
+        Assert.All(errors.Take(4), Sub(e) Assert.Equal(SolvedState.Solved, e.Solved))
+        Dim text = CType(EntitiesOf("Model")(2), DBText)
+        Assert.Equal({"ROMANS", "250", "1"}, {text.TextStyleName, text.Height.ToString, text.WidthFactor.ToString})
+        Assert.Equal("{\Farial|c0;\W0.8;x \Ftimes|c0;\W0.8;y}", CType(EntitiesOf("Model")(3), MText).Contents)
+        Assert.Equal({"Invalid text font - times", "Invalid text height - 125"}, Definitions(RunCheck(checker, "Layout1")))
+    End Sub
+
+    <Fact>
+    Public Sub AStyleTheDrawingLacksIsRefusedAndCancelChangesNothing()
+        Drawing()
+        Dim checker = Loaded(Of CheckTextDimensions)(Standards)
+        Dim style = RunCheck(checker, "Layout1")(0)
+        Dim answers As New Answers(Sub(f)
+                                       Find(Of ComboBox)(f, "cmbTextValues").SelectedItem = "MISSING"
+                                       Click(f, "btnChange")
+                                   End Sub, Acknowledge, Sub(f) Click(f, "btnCancel"))
+        Using answers
+            checker.Solve(style, "Change Text Style")
+            checker.Solve(style, "Change Text Style")
+        End Using
+        Assert.Equal(0, answers.Left)
+        Assert.Equal(SolvedState.Possible, style.Solved)
+        Assert.Equal("OTHER", CType(EntitiesOf("Model")(2), DBText).TextStyleName)
+    End Sub
+End Class
