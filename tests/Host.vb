@@ -19,7 +19,10 @@ Friend Module Host
 
     ''' <summary>A checker whose panel is loaded from its module of the standards, editing allowed.</summary>
     Friend Function Loaded(Of T As {IChecker, New})(standards As XElement) As T
-        Dim checker As New T
+        Return Loaded(New T, standards)
+    End Function
+
+    Friend Function Loaded(Of T As IChecker)(checker As T, standards As XElement) As T
         Dim panel As IOptions = CType(checker.Options, IOptions)
         Dim options As XElement = standards.Elements("Options").FirstOrDefault(Function(e) e.@module = checker.Name)
         panel.LoadOptions(If(options, New XElement("Options")), New XDocument(standards), True)
@@ -100,7 +103,7 @@ Friend Module Host
     ''' Answers the modal dialogs that open while it lives, in order, one step each: a WinForms timer
     ''' finds the newest modal form in Application.OpenForms and runs the next step on it, again when
     ''' it comes back on top after another dialog. A dialog
-    ''' with no step left is cancelled and counted in Unexpected.
+    ''' with no step left, or whose step fails, is cancelled and counted in Unexpected.
     ''' </summary>
     Friend Class Answers
         Implements IDisposable
@@ -126,18 +129,56 @@ Friend Module Host
             Dim dialog As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Visible AndAlso f.Modal)
             If dialog Is Nothing OrElse dialog Is mLast Then Return
             mLast = dialog
+            ' A dialog shown again later, as a file dialog is, is answered again.
+            AddHandler dialog.VisibleChanged, AddressOf Hidden
             Answered.Add(dialog)
             If mSteps.Count = 0 Then
                 Unexpected += 1
                 dialog.DialogResult = DialogResult.Cancel
             Else
-                ' Run after this tick, so that a dialog the step opens does not hold the timer.
-                dialog.BeginInvoke(mSteps.Dequeue(), dialog)
+                ' Run after this tick, so that a dialog the step opens does not hold the timer. A step
+                ' that fails cancels its dialog.
+                Dim answer As Action(Of Form) = mSteps.Dequeue()
+                dialog.BeginInvoke(New Action(Sub()
+                                                  Try
+                                                      answer(dialog)
+                                                  Catch ex As Exception
+                                                      Unexpected += 1
+                                                      dialog.DialogResult = DialogResult.Cancel
+                                                  End Try
+                                              End Sub))
             End If
+        End Sub
+
+        Private Sub Hidden(sender As Object, e As EventArgs)
+            If sender Is mLast AndAlso Not mLast.Visible Then mLast = Nothing
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             mTimer.Dispose()
         End Sub
     End Class
+End Module
+
+Friend Module Panels
+    ''' <summary>The panel of a checker loaded from the standards, shown so its buttons can be clicked.</summary>
+    Friend Function PanelOf(checker As IChecker, standards As XElement) As Control
+        Dim panel As Control = CType(Loaded(Of IChecker)(checker, standards).Options, Control)
+        Shown(panel)
+        Return panel
+    End Function
+
+    ''' <summary>The answer to the file dialog that an import opens: the file typed in, then Open.</summary>
+    Friend Function ChooseFile(path As String) As Action(Of Form)
+        Return Sub(f)
+                   AllControls(f).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                   ClickText(f, "Open")
+               End Sub
+    End Function
+
+    Friend Function TempFile(ParamArray lines As String()) As String
+        Dim path As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllLines(path, lines)
+        Return path
+    End Function
 End Module
