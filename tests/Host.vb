@@ -56,15 +56,10 @@ Friend Module Host
     End Function
 
     Friend Function NamesIn(tableId As ObjectId) As List(Of String)
-        Using tr As Transaction = tableId.Database().TransactionManager.StartTransaction()
+        Using tr As Transaction = HostApplicationServices.WorkingDatabase.TransactionManager.StartTransaction()
             Return CType(tr.GetObject(tableId, OpenMode.ForRead), SymbolTable).Cast(Of ObjectId).
                 Select(Function(id) CType(tr.GetObject(id, OpenMode.ForRead), SymbolTableRecord).Name).ToList()
         End Using
-    End Function
-
-    <Runtime.CompilerServices.Extension>
-    Friend Function Database(id As ObjectId) As Database
-        Return HostApplicationServices.WorkingDatabase
     End Function
 
     ''' <summary>The panel on a shown window, so that its buttons can be clicked.</summary>
@@ -103,7 +98,7 @@ Friend Module Host
     ''' Answers the modal dialogs that open while it lives, in order, one step each: a WinForms timer
     ''' finds the newest modal form in Application.OpenForms and runs the next step on it, again when
     ''' it comes back on top after another dialog. A dialog
-    ''' with no step left, or whose step fails, is cancelled and counted in Unexpected.
+    ''' with no step left, or whose step fails, is cancelled.
     ''' </summary>
     Friend Class Answers
         Implements IDisposable
@@ -111,8 +106,6 @@ Friend Module Host
         Private ReadOnly mSteps As Queue(Of Action(Of Form))
         Private mLast As Form
         Private WithEvents mTimer As New Timer With {.Interval = 50}
-        Public Property Unexpected As Integer
-        Public ReadOnly Property Answered As New List(Of Form)
 
         Public Sub New(ParamArray steps As Action(Of Form)())
             mSteps = New Queue(Of Action(Of Form))(steps)
@@ -131,9 +124,7 @@ Friend Module Host
             mLast = dialog
             ' A dialog shown again later, as a file dialog is, is answered again.
             AddHandler dialog.VisibleChanged, AddressOf Hidden
-            Answered.Add(dialog)
             If mSteps.Count = 0 Then
-                Unexpected += 1
                 dialog.DialogResult = DialogResult.Cancel
             Else
                 ' Run after this tick, so that a dialog the step opens does not hold the timer. A step
@@ -143,7 +134,6 @@ Friend Module Host
                                                   Try
                                                       answer(dialog)
                                                   Catch ex As Exception
-                                                      Unexpected += 1
                                                       dialog.DialogResult = DialogResult.Cancel
                                                   End Try
                                               End Sub))
