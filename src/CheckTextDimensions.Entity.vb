@@ -112,7 +112,7 @@ Partial Public Class CheckTextDimensions
         ' at each scale. "1:50" multiplies by 50.
         If checkError.User1 <> "" Then
             heights = (From scale In checkError.User1.Split(","c)
-                       From height In _Options.GetHeightList
+                       From height In heights
                        Select scaled = (Convert.ToDouble(height.Trim) * Convert.ToDouble(scale.Substring(scale.LastIndexOf(":") + 1).Trim)).ToString).ToList
         End If
         ChangeText(checkError, "Change Text Height", "Text Height", heights,
