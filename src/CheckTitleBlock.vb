@@ -83,11 +83,12 @@ Public Class CheckTitleBlock
 
         ' Check there is a title block on the drawing
         Dim BlockName As String = ""
-        result = CheckTitleBlockExists(db, coptions, BlockName)
+        Dim TitleBlockId As ObjectId = ObjectId.Null
+        result = CheckTitleBlockExists(db, coptions, BlockName, TitleBlockId)
 
         ' Check attributes - but only if title block found
         If result = CheckResult.NoErrors Then
-            result = CheckAttributes(BlockName, db, coptions)
+            result = CheckAttributes(BlockName, TitleBlockId, db, coptions)
         Else
             Return result
         End If
@@ -96,10 +97,10 @@ Public Class CheckTitleBlock
     End Function
 
     ''' <summary>
-    ''' Returns NoErrors and sets BlockName only when exactly one title block reference is on
-    ''' the layout.
+    ''' Returns NoErrors and sets BlockName and TitleBlockId only when exactly one title block
+    ''' reference is on the layout.
     ''' </summary>
-    Private Function CheckTitleBlockExists(db As Database, coptions As CheckOptions, ByRef BlockName As String) As CheckResult
+    Private Function CheckTitleBlockExists(db As Database, coptions As CheckOptions, ByRef BlockName As String, ByRef TitleBlockId As ObjectId) As CheckResult
 
 #Region "check titleblock exists"
         Dim lbrs As New List(Of BlockReference)
@@ -164,16 +165,28 @@ Public Class CheckTitleBlock
             End If
         End Using
         ' Reached only when exactly one title block was found. Later checks look the
-        ' definition up by this name, not by the reference.
+        ' definition up by this name, and read the attributes of this reference.
         BlockName = lbrs.Item(0).Name
+        TitleBlockId = lbrs.Item(0).ObjectId
         Return CheckResult.NoErrors
 #End Region
     End Function
 
-    Private Function CheckAttributes(BlockName As String, db As Database, coptions As CheckOptions) As CheckResult
+    Private Function CheckAttributes(BlockName As String, TitleBlockId As ObjectId, db As Database, coptions As CheckOptions) As CheckResult
 
 #Region "Check attributes"
         Dim result As CheckResult = CheckResult.NoErrors
+
+        ' A layout name given for the title block in the standards must be the layout's own.
+        Dim LayoutName As String = _Options.GetLayoutName(BlockName)
+        If LayoutName <> "" And LayoutName <> coptions.Layout Then
+            Dim cerror As New CheckError(Me, "Incorrect layout name - " & coptions.Layout, "STDR_TitleBlock", "Incorrect layout name", "The """ & coptions.Layout & """ layout should be named """ & LayoutName & """", coptions.Layout)
+            cerror.Solvers = New List(Of String) From {"Rename Layout"}
+            cerror.ObjectId = TitleBlockId
+            cerror.Layout = coptions.Layout
+            coptions.CheckErrors.Add(cerror)
+            result = CheckResult.HasErrors
+        End If
 
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
@@ -183,8 +196,8 @@ Public Class CheckTitleBlock
             Dim arefids As ObjectIdCollection = btr.GetBlockReferenceIds(True, False)
             Dim Attribs As Dictionary(Of String, String) = _Options.Attributes
             If arefids IsNot Nothing And arefids.Count > 0 Then
-                ' Only the first direct reference of the title block definition is read.
-                Dim AttCollection As AttributeCollection = CType(tr.GetObject(arefids.Item(0), OpenMode.ForRead, False), BlockReference).AttributeCollection
+                ' The attributes are read from the title block reference on the checked layout.
+                Dim AttCollection As AttributeCollection = CType(tr.GetObject(TitleBlockId, OpenMode.ForRead, False), BlockReference).AttributeCollection
                 For Each aobjId As ObjectId In AttCollection
                     Dim AttRef As AttributeReference = tr.GetObject(aobjId, OpenMode.ForRead, False)
                     Dim tag As String = AttRef.Tag
@@ -194,7 +207,7 @@ Public Class CheckTitleBlock
                     If tag.ToUpperInvariant = "SCALE" Then
                         Dim Scale As String = AttRef.TextString.Trim
                         If Scale <> "" And Scale.ToUpperInvariant <> "AS SHOWN" Then
-                            result = CheckViewportScales(db, coptions, Scale)
+                            If CheckViewportScales(db, coptions, Scale) = CheckResult.HasErrors Then result = CheckResult.HasErrors
                         ElseIf Scale = "" Then
                             Dim cerror As New CheckError(Me, "Scale value not set.", "STDR_Attribute",
                                                           "Scale value not not set.", "Check scale and add to title block", coptions.Layout)
@@ -258,8 +271,8 @@ Public Class CheckTitleBlock
     Private Function CheckViewportScales(db As Database, coptions As CheckOptions, Scales As String) As CheckResult
         Dim result As CheckResult = CheckResult.NoErrors
 
-        ' All viewports in the database are checked here. They are not filtered by
-        ' coptions.Layout, so errors raised here carry an empty Layout.
+        ' Only the viewports on coptions.Layout are checked. Errors raised here carry an empty
+        ' Layout.
         Dim vpids As ObjectIdCollection = db.GetViewports(True)
         Dim mHeight As Double
         Dim CurrentScale As Double
@@ -267,6 +280,7 @@ Public Class CheckTitleBlock
         Using tr = db.TransactionManager.StartTransaction
             For Each vpid As ObjectId In vpids
                 Dim vp As Viewport = tr.GetObject(vpid, OpenMode.ForRead)
+                If CType(tr.GetObject(CType(tr.GetObject(vp.BlockId, OpenMode.ForRead), BlockTableRecord).LayoutId, OpenMode.ForRead), Layout).LayoutName <> coptions.Layout Then Continue For
 
                 mHeight = vp.Height
                 ' The scale denominator is the viewport's eighth XData value divided by its
@@ -308,10 +322,9 @@ Public Class CheckTitleBlock
                         coptions.CheckErrors.Add(cerr)
                         result = CheckResult.HasErrors
                     Else
-                        ' This is a plain substring test against the title block text. For
-                        ' example, "1:50" matches a scale of 50. A scale of 50 passes only if
-                        ' CStr prints exactly "50".
-                        If Not Scales.Contains(CStr(CurrentScale)) Then
+                        ' This is a plain substring test of the whole scale against the title
+                        ' block text. For example, "1:50" matches a scale of 50 or 50.01.
+                        If Not Scales.Contains(CStr(CInt(CurrentScale))) Then
                             message = "Viewport scale not listed 1:" & CInt(CurrentScale)
                             Dim cerr As New CheckError(Me, message, "STDR_titleblock",
                             "Viewport scale not listed", "Viewport scale not listed 1:" & CInt(CurrentScale) & " on """ & coptions.Layout & """ layout", coptions.Layout)

@@ -134,9 +134,9 @@ Public Class TitleBlockOptions
         ' Create elements and attributes
         Dim NamesNode = New XElement("Names")
         For Each item As ListViewItem In lstNames.Items
-            ' The layoutname is always written empty, whatever was loaded.
+            ' A row added by New or by Import has no layout subitem, and is written empty.
             NamesNode.Add(New XElement("Name",
-                                       New XAttribute("layoutname", ""),
+                                       New XAttribute("layoutname", If(item.SubItems.Count > 1, item.SubItems(1).Text, "")),
                                        item.Text))
         Next
         Dim AttributesNode = New XElement("Attributes")
@@ -355,12 +355,13 @@ Public Class TitleBlockOptions
     End Function
 
     ''' <summary>
-    ''' First throws if no name matches, so call this only for a name ContainsName accepts. The row
-    ''' must also carry a layout subitem.
+    ''' First throws if no name matches, so call this only for a name ContainsName accepts. A row
+    ''' without a layout subitem gives "".
     ''' </summary>
     Friend Function GetLayoutName(ByVal tblock As String) As String
         ' Return the layout to set based on the title block being inserted
-        Return (From item As ListViewItem In Me.lstNames.Items Where item.Text.ToLowerInvariant = tblock.ToLowerInvariant Select item).First.SubItems(1).Text
+        Dim row As ListViewItem = (From item As ListViewItem In Me.lstNames.Items Where item.Text.ToLowerInvariant = tblock.ToLowerInvariant Select item).First
+        Return If(row.SubItems.Count > 1, row.SubItems(1).Text, "")
     End Function
 
     ''' <summary>

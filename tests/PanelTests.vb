@@ -108,7 +108,7 @@ Public Class PanelTests
         End Using
 
         Dim options = Saved(panel)
-        Assert.Equal({"TB_A1", "TB_A2"}, Rows(options, "Name", ""))
+        Assert.Equal({"TB_A1|Sheet A", "TB_A2|"}, Rows(options, "Name", "", "layoutname"))
         Assert.Equal({"DWGNO|Drawing number|Yes|Yes", "TITLE|Title|No|No"}, Rows(options, "Attribute", "", "description", "required", "matchName"))
         Assert.Equal({"Drawing Number|DWGNO"}, Rows(CType(panel, IOptions).SaveAdditionalOptions(), "TitleBlockValue", "tag", "value"))
     End Sub

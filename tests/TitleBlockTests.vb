@@ -19,7 +19,8 @@ Public Class TitleBlockTests
             </TitleBlockValues>
         </CADCheckerOptions>
 
-    Private Function Drawing(Optional scale As String = "1:50 1:100", Optional blocks As Integer = 1) As Database
+    ''' <summary>Layout1 and SHEET carry the same title block, with their own values and viewports.</summary>
+    Private Function Drawing(Optional scale As String = "1:50 1:100", Optional blocks As Integer = 1, Optional sheet As String = "Sheet A") As Database
         Return OpenDrawing(<Drawing name="C:\P\1234\A-101.dwg">
                                <Block name="TB_A1"/>
                                <Layout name="Layout1">
@@ -35,6 +36,14 @@ Public Class TitleBlockTests
                                    <Viewport height="100" viewHeight="3333"/>
                                </Layout>
                                <Layout name="Layout2"/>
+                               <Layout name=<%= sheet %>>
+                                   <BlockReference name="TB_A1">
+                                       <Attribute tag="DWGNO">A-101</Attribute>
+                                       <Attribute tag="TITLE"></Attribute>
+                                       <Attribute tag="SCALE">1:50</Attribute>
+                                   </BlockReference>
+                                   <Viewport height="200" viewHeight="10002"/>
+                               </Layout>
                            </Drawing>)
     End Function
 
@@ -49,12 +58,21 @@ Public Class TitleBlockTests
     Public Sub CheckReportsAttributesTheDrawingNameAndViewportScales()
         Drawing()
         Dim errors = RunCheck(Loaded(Of CheckTitleBlock)(Standards), "Layout1")
-        Assert.Equal({"Drawing Name not matching attribute.", "Attribute value not set - TITLE",
+        Assert.Equal({"Incorrect layout name - Layout1", "Drawing Name not matching attribute.", "Attribute value not set - TITLE",
                       "Viewport scale not listed 1:20", "Invalid viewport scale found 1:33"}, Definitions(errors))
         Assert.Equal(CheckResult.HasErrors, LastResult)
-        Assert.Equal({"Set Filename Value"}, errors(0).Solvers)
-        Assert.Equal({"Set Attribute Value"}, errors(1).Solvers)
-        Assert.Equal("1:50 1:100", errors(2).User1)
+        Assert.Equal({"Rename Layout"}, errors(0).Solvers)
+        Assert.Equal({"Set Filename Value"}, errors(1).Solvers)
+        Assert.Equal({"Set Attribute Value"}, errors(2).Solvers)
+        Assert.Equal("1:50 1:100", errors(3).User1)
+    End Sub
+
+    <Fact>
+    Public Sub EachLayoutIsCheckedByItsOwnTitleBlockAndViewports()
+        ' Sheet A's viewport at 1:50.01 is taken as the listed 1:50; the attribute error keeps HasErrors.
+        Drawing()
+        Assert.Equal({"Attribute value not set - TITLE"}, Definitions(RunCheck(Loaded(Of CheckTitleBlock)(Standards), "Sheet A")))
+        Assert.Equal(CheckResult.HasErrors, LastResult)
     End Sub
 
     <Fact>
@@ -79,9 +97,11 @@ Public Class TitleBlockTests
 
     <Fact>
     Public Sub SolversSetTheAttributesTheViewportScaleAndTheLayoutName()
-        Dim db = Drawing()
+        Dim db = Drawing(sheet:="Sheet B")
         Dim checker = Loaded(Of CheckTitleBlock)(Standards)
         Dim errors = RunCheck(checker, "Layout1")
+        Dim rename = errors(0)
+        errors.RemoveAt(0)
 
         checker.Solve(errors(0), "Set Filename Value")
         Using New Answers(Sub(f)
@@ -101,14 +121,10 @@ Public Class TitleBlockTests
         Assert.Equal("A-101", Attribute("DWGNO").TextString)
         Assert.Equal("Ground floor", Attribute("TITLE").TextString)
         Assert.Equal(10000, EntitiesOf("Layout1").OfType(Of Viewport)().ElementAt(1).ViewHeight)
-        Assert.Equal({"Invalid viewport scale found 1:33"}, Definitions(RunCheck(checker, "Layout1")))
 
-        ' No check offers Rename Layout: the host reaches it by name on the title block's error.
-        Dim rename As New CheckError(checker, "Incorrect layout name", "STDR_TitleBlock", "Incorrect layout name", "", "Layout1")
-        rename.ObjectId = EntitiesOf("Layout1").OfType(Of BlockReference)().First().ObjectId
         checker.Solve(rename, "Rename Layout")
         Assert.Equal(SolvedState.Solved, rename.Solved)
-        Assert.NotNull(EntitiesOf("Sheet A"))
+        Assert.Equal({"Invalid viewport scale found 1:33"}, Definitions(RunCheck(checker, "Sheet A")))
     End Sub
 
     <Fact>
@@ -117,10 +133,10 @@ Public Class TitleBlockTests
         Dim checker = Loaded(Of CheckTitleBlock)(Standards)
         Dim errors = RunCheck(checker, "Layout1")
         Using New Answers(Sub(f) ClickText(f, "Cancel"), Sub(f) Click(f, "btnCancel"))
-            checker.Solve(errors(1), "Set Attribute Value")
-            checker.Solve(errors(2), "Change Viewport Size")
+            checker.Solve(errors(2), "Set Attribute Value")
+            checker.Solve(errors(3), "Change Viewport Size")
         End Using
-        Assert.Equal(SolvedState.Possible, errors(1).Solved)
+        Assert.Equal(SolvedState.Possible, errors(2).Solved)
         Assert.Equal("", Attribute("TITLE").TextString)
         Assert.Equal(2000, EntitiesOf("Layout1").OfType(Of Viewport)().ElementAt(1).ViewHeight)
     End Sub
