@@ -109,11 +109,14 @@ Partial Public Class CheckTextDimensions
     Private Sub ChangeTextHeight(ByVal checkError As CheckError)
         Dim heights As List(Of String) = _Options.GetHeightList
         ' A model-space error carries the title block's scales, and each allowed height is offered
-        ' at each scale. "1:50" multiplies by 50.
+        ' at each scale. "1:50" multiplies by 50. As in the check, a piece that is not a scale,
+        ' such as "@" in "1:100 @ A1", is skipped.
         If checkError.User1 <> "" Then
             heights = (From scale In checkError.User1.Split(","c)
+                       Let factor = scale.Substring(scale.LastIndexOf(":") + 1).Trim
+                       Where Double.TryParse(factor, 0.0)
                        From height In heights
-                       Select scaled = (Convert.ToDouble(height.Trim) * Convert.ToDouble(scale.Substring(scale.LastIndexOf(":") + 1).Trim)).ToString).ToList
+                       Select scaled = (Convert.ToDouble(height.Trim) * Convert.ToDouble(factor)).ToString).ToList
         End If
         ChangeText(checkError, "Change Text Height", "Text Height", heights,
                    Sub(ent, value)

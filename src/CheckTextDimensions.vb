@@ -31,11 +31,12 @@ Partial Public Class CheckTextDimensions
 
         ' An empty result means no accepted title block was found on coptions.Layout. Parts then
         ' stays Nothing and CheckEntity receives Nothing.
-        Scale = CheckTitleBlockExists(db, coptions)
+        Dim TitleBlockId As ObjectId = ObjectId.Null
+        Scale = CheckTitleBlockExists(db, coptions, TitleBlockId)
         ScaleArray = ""
         Dim Parts() As String = Nothing
         If Scale <> "" Then
-            ScaleArray = GetScales(Scale, db, coptions)
+            ScaleArray = GetScales(Scale, TitleBlockId, db, coptions)
 
             ' "1:50, 1:100" splits on the comma into "1:50" and " 1:100", keeping the leading
             ' space. "1:50 1:100" splits on the space into "1:50" and "1:100".
@@ -66,10 +67,9 @@ Partial Public Class CheckTextDimensions
                         Dim ent As Entity = transaction.GetObject(id, OpenMode.ForRead, False)
                         ' Only single-line and multiline text reach CheckEntity.
                         If TypeOf ent Is DBText Or TypeOf ent Is MText Then
-                            ' Exit For leaves only this layout's entity loop, so the remaining
-                            ' layouts are still visited.
+                            ' The whole scan stops once the maximum is reached.
                             If CheckEntity(db, ent, coptions, Parts, thelayout.LayoutName) = CheckResult.Aborted Then
-                                Exit For
+                                Return CheckResult.Passed
                             End If
                         End If
                     Next
@@ -80,7 +80,7 @@ Partial Public Class CheckTextDimensions
                         Dim ent As Entity = transaction.GetObject(id, OpenMode.ForRead, False)
                         If TypeOf ent Is DBText Or TypeOf ent Is MText Then
                             If CheckEntity(db, ent, coptions, Parts, "ModelSpace") = CheckResult.Aborted Then
-                                Exit For
+                                Return CheckResult.Passed
                             End If
                         End If
                     Next
@@ -284,7 +284,7 @@ Partial Public Class CheckTextDimensions
         Return Nothing
     End Function
 
-    Private Function CheckTitleBlockExists(ByVal db As Database, ByVal coptions As CheckOptions) As String
+    Private Function CheckTitleBlockExists(ByVal db As Database, ByVal coptions As CheckOptions, ByRef TitleBlockId As ObjectId) As String
         'determine if a title block of defined type is present
 
         Dim mycurrentLayoutName As String
@@ -315,6 +315,7 @@ Partial Public Class CheckTextDimensions
                                 ' returned if there is none.
                                 If _Options.ContainsTitleBlockName(blr.Name) Then
                                     TBName = blr.Name
+                                    TitleBlockId = blr.ObjectId
                                     Exit For
                                 End If
                             End If
@@ -335,7 +336,7 @@ Partial Public Class CheckTextDimensions
 
     End Function
 
-    Private Function GetScales(ByVal BlockName As String, ByVal db As Database, ByVal coptions As CheckOptions) As String
+    Private Function GetScales(ByVal BlockName As String, ByVal TitleBlockId As ObjectId, ByVal db As Database, ByVal coptions As CheckOptions) As String
 
         Dim ScaleDefinition As String = ""
         ' Never committed, so disposing aborts it. Nothing is changed because nothing is opened
@@ -350,11 +351,11 @@ Partial Public Class CheckTextDimensions
 
             'get all references to block instance
             Dim objIds As ObjectIdCollection = thisBTR.GetBlockReferenceIds(True, False)
-            ' Direct references only, without forcing validity. Only the first reference's
-            ' attributes are read, and other inserts of the title block are not consulted.
+            ' Direct references only, without forcing validity. Only the attributes of the
+            ' reference found on coptions.Layout are read.
             If objIds IsNot Nothing And objIds.Count > 0 Then
-                'get all the attributes in the first block reference
-                Dim attColl As AttributeCollection = CType(transaction.GetObject(objIds(0), OpenMode.ForRead, False), BlockReference).AttributeCollection
+                'get all the attributes in the layout's block reference
+                Dim attColl As AttributeCollection = CType(transaction.GetObject(TitleBlockId, OpenMode.ForRead, False), BlockReference).AttributeCollection
 
                 'loop through the collection getting attribute
                 For Each objID As ObjectId In attColl

@@ -30,6 +30,9 @@ Public Class TextTests
                                    <DBText height="2.5" style="ROMANS">paper</DBText>
                                    <DBText height="125" style="ROMANS">paper, too high</DBText>
                                </Layout>
+                               <Layout name="Layout3">
+                                   <BlockReference name="TB_A1"><Attribute tag="SCALE">1:20 @ A1</Attribute></BlockReference>
+                               </Layout>
                            </Drawing>)
     End Function
 
@@ -58,10 +61,30 @@ Public Class TextTests
     End Sub
 
     <Fact>
-    Public Sub TheMaximumEndsTheScanOfEachSpace()
+    Public Sub TheMaximumEndsTheWholeScan()
         Drawing()
         Dim errors = RunCheck(Loaded(Of CheckTextDimensions)(Standards), "Layout1", maximum:=1)
-        Assert.Equal({"Invalid text style - OTHER", "Invalid text height - 125"}, Definitions(errors))
+        Assert.Equal({"Invalid text style - OTHER"}, Definitions(errors))
+    End Sub
+
+    Private Function Pick(value As String) As Action(Of Form)
+        Return Sub(f)
+                   Find(Of ComboBox)(f, "cmbTextValues").SelectedItem = value
+                   Click(f, "btnChange")
+               End Sub
+    End Function
+
+    <Fact>
+    Public Sub EachLayoutScalesModelHeightsByItsOwnTitleBlock()
+        ' Layout3's SCALE "1:20 @ A1": what is not a scale is skipped, by the check and by the solver.
+        Drawing()
+        Dim checker = Loaded(Of CheckTextDimensions)(Standards)
+        Dim errors = RunCheck(checker, "Layout3")
+        Assert.Equal({"Invalid text height - 125", "Invalid text height - 350"}, Definitions(errors).Take(2))
+        Using New Answers(Pick("70"))
+            checker.Solve(errors(0), "Change Text Height")
+        End Using
+        Assert.Equal(70, CType(EntitiesOf("Model")(0), DBText).Height)
     End Sub
 
     <Fact>
@@ -69,11 +92,7 @@ Public Class TextTests
         Drawing()
         Dim checker = Loaded(Of CheckTextDimensions)(Standards)
         Dim errors = RunCheck(checker, "Layout1")
-        Dim pick = Function(value As String) CType(Sub(f As Form)
-                                                       Find(Of ComboBox)(f, "cmbTextValues").SelectedItem = value
-                                                       Click(f, "btnChange")
-                                                   End Sub, Action(Of Form))
-        Using New Answers(pick("ROMANS"), pick("250"), pick("1"), pick("0.8"))
+        Using New Answers(Pick("ROMANS"), Pick("250"), Pick("1"), Pick("0.8"))
             checker.Solve(errors(0), "Change Text Style")
             checker.Solve(errors(1), "Change Text Height")
             checker.Solve(errors(2), "Change Text Width")
@@ -92,10 +111,7 @@ Public Class TextTests
         Drawing()
         Dim checker = Loaded(Of CheckTextDimensions)(Standards)
         Dim style = RunCheck(checker, "Layout1")(0)
-        Dim answers As New Answers(Sub(f)
-                                       Find(Of ComboBox)(f, "cmbTextValues").SelectedItem = "MISSING"
-                                       Click(f, "btnChange")
-                                   End Sub, Acknowledge, Sub(f) Click(f, "btnCancel"))
+        Dim answers As New Answers(Pick("MISSING"), Acknowledge, Sub(f) Click(f, "btnCancel"))
         Using answers
             checker.Solve(style, "Change Text Style")
             checker.Solve(style, "Change Text Style")
