@@ -182,9 +182,9 @@ Public Class CheckEntities
                 If Not tLayers = "" Then
                     Dim llayerslist As List(Of String) = _Options.GetLayerDefinitions(tLayers)
                     For Each sitm In llayerslist
-                        ' The layer name is upper-cased before the Like match, so the wildcard
-                        ' patterns are compared against the upper-case form.
-                        If tLayer.ToUpper Like sitm Then
+                        ' The layer name and the wildcard pattern are both upper-cased before the
+                        ' Like match, so a rule matches whatever case it is typed in.
+                        If tLayer.ToUpper Like sitm.ToUpper Then
                             lPass = True
                         End If
 

@@ -26,11 +26,10 @@ Public Class CheckLineTypes
                 ' skipped unless the options ask for external references.
                 If coptions.CheckXRefs OrElse ltr.IsDependent = False Then
                     ' For "Site|DASHED" the part after the bar, "DASHED", is looked up. With no
-                    ' bar, IndexOf gives -1 and Substring(0) is the whole name, so the
-                    ' non-short-circuit And does not throw. A record is flagged if either lookup
-                    ' fails.
-                    If (ltr.Name.Contains("|") And _Options.ContainsLineType(ltr.Name.Substring(ltr.Name.IndexOf("|") + 1)) = False) _
-                    Or _Options.ContainsLineType(ltr.Name) = False Then
+                    ' bar, IndexOf gives -1 and Substring(0) is the whole name. A record is
+                    ' flagged only if neither the part nor the whole name is listed.
+                    If _Options.ContainsLineType(ltr.Name.Substring(ltr.Name.IndexOf("|") + 1)) = False _
+                    And _Options.ContainsLineType(ltr.Name) = False Then
                         Dim dErr As New CheckError(Me, "Invalid line type - """ & ltr.Name & """",
                                                         "STDR_linetype",
                                                         "Invalid line type",

@@ -198,8 +198,7 @@ Public Class EntitiesOptions
         Try
             Dim EntityForm As New EntityForm(EntityList)
             If lvEntityOnLayers.SelectedIndices.Count > 0 Then
-                ' Rows added by Import have no Tag. CInt turns that into 0, so the first catalogue
-                ' entry is preselected.
+                ' The row's Tag holds its catalogue position, -1 for a type not in the catalogue.
                 EntityForm.EntityPosisiton = CInt(lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0)).Tag)
                 EntityForm.LayerName = lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0)).SubItems(1).Text
                 If EntityForm.ShowDialog = DialogResult.OK Then
@@ -291,6 +290,7 @@ Public Class EntitiesOptions
                                     'add line
                                     Dim layer As String = sOut
                                     Dim itm As ListViewItem = lvEntityOnLayers.Items.Add(EntityType)
+                                    itm.Tag = GetListPosition(EntityType)
                                     itm.SubItems.Add(layer)
                             End Select
                         Next

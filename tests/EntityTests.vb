@@ -9,6 +9,7 @@ Public Class EntityTests
                        <Settings colourbylayer="True" linetypebylayer="True" checkblocks=<%= blocks.ToString %>>
                            <EntityData user="LINE" layer="A-WALL*"/>
                            <EntityData user="TEXT" layer="A-TEXT*"/>
+                           <EntityData user="LINE" layer="b-*"/>
                        </Settings>
                    </Options>
                    <EntityValues>
@@ -33,6 +34,7 @@ Public Class EntityTests
                                    <DBText layer="0"/>
                                    <BlockReference name="DOOR"/>
                                    <BlockReference name="SITE|PLAN"/>
+                                   <Line layer="B-CORE"/>
                                </Layout>
                                <Layout name="Layout1">
                                    <Line layer="A-WALL" color="0"/>
@@ -44,6 +46,7 @@ Public Class EntityTests
 
     <Fact>
     Public Sub CheckFlagsColourLineTypeAndLayerInModelSpaceTheLayoutAndBlocks()
+        ' The rule typed in lower case, b-*, lets the line on B-CORE pass.
         Drawing()
         Dim errors = RunCheck(Loaded(Of CheckEntities)(Standards()), "Layout1")
         Assert.Equal({"Colour not ByLayer - 1", "LineType not ByLayer", "LINE On wrong layer",

@@ -55,9 +55,9 @@ Public Class LineTypeTests
         Dim checker = Loaded(Of CheckLineTypes)(Standards)
         Dim errors = RunCheck(checker, "Layout1", xrefs:=True)
 
-        ' A dependent name is looked up whole as well as after the bar, so SITE|DASHED is flagged too.
+        ' A dependent name passes when the part after the bar is listed, so SITE|DASHED does.
         Dim site = errors.Where(Function(e) e.Definition.Contains("SITE|")).ToList()
-        Assert.Equal({"Invalid line type - ""SITE|HIDDEN""", "Invalid line type - ""SITE|DASHED"""}, Definitions(site))
+        Assert.Equal({"Invalid line type - ""SITE|HIDDEN"""}, Definitions(site))
         Assert.Equal("The line type ""HIDDEN"" on reference ""SITE"" is not valid.", site(0).Description)
         Assert.All(site, Sub(e) Assert.Empty(e.Solvers))
         Assert.Equal(2, RunCheck(checker, "Layout1").Count)

@@ -201,13 +201,20 @@ Public Class PanelTests
     End Sub
 
     <Fact>
-    Public Sub EntitiesImportReadsTypesAndLayersByTheirHeaders()
-        Dim panel = PanelOf(New CheckEntities, <CADCheckerOptions/>)
-        Using New Answers(ChooseFile(TempFile("""LAYERNAME"",""ETYPE""", """X"",""LINE""", """A-WALL*"",""LINE""", """A-TEXT*"",""TEXT""")))
+    Public Sub EntitiesImportReadsTypesAndLayersByTheirHeadersAndItsRowsEditAsTheirOwnType()
+        Dim panel = PanelOf(New CheckEntities, <CADCheckerOptions><EntityValues>
+                                                   <EntityValue acentity="AcDbLine" code="LINE" user="LINE" type="Line" VisibleName="Line"/>
+                                                   <EntityValue acentity="AcDbText" code="TEXT" user="TEXT" type="Text" VisibleName="Text"/>
+                                               </EntityValues></CADCheckerOptions>)
+        Using New Answers(ChooseFile(TempFile("""LAYERNAME"",""ETYPE""", """X"",""LINE""", """A-WALL*"",""LINE""", """A-TEXT*"",""TEXT""", """A-*"",""LINE""")))
             Click(panel, "btnImport")
         End Using
+        Find(Of ListView)(panel, "lvEntityOnLayers").Items(3).Selected = True
+        Using New Answers(Fill("txtLayer", "A-T*", "btnOK"))
+            Click(panel, "btnEdit")
+        End Using
         ' LAYERNAME comes first here, so each row takes the type of the row before it.
-        Assert.Equal({"|X", "LINE|A-WALL*", "LINE|A-TEXT*"}, Rows(Saved(panel), "EntityData", "user", "layer"))
+        Assert.Equal({"|X", "LINE|A-WALL*", "LINE|A-TEXT*", "TEXT|A-T*"}, Rows(Saved(panel), "EntityData", "user", "layer"))
     End Sub
 
     <Fact>
