@@ -838,9 +838,7 @@ Public Class LayerOptions
                                 Case "ALIASLEN"
                                     If CInt(ColVal) > 0 Then
                                         nItem.SubItems.Add("True")
-                                        ' The alias length is taken from the sixth column of the
-                                        ' row whatever the header says.
-                                        nItem.SubItems.Add(CInt(arr(5)).ToString)
+                                        nItem.SubItems.Add(CInt(ColVal).ToString)
                                     Else
                                         nItem.SubItems.Add("False")
                                         nItem.SubItems.Add(0)

@@ -10,6 +10,7 @@ Public Class frmFieldDefinition
     Private mAliasLength As String
     Private mLinkedToAlias As String
     Private mCurrentAlias As String
+    Private mOpenedName As String
 
     Public Property FieldName() As String
         Get
@@ -17,6 +18,7 @@ Public Class frmFieldDefinition
         End Get
         Set(ByVal value As String)
             mFieldName = value
+            mOpenedName = value
             txtFieldName.Text = value
         End Set
     End Property
@@ -108,8 +110,8 @@ Public Class frmFieldDefinition
         mAliasLength = txtAliasLength.Text
 
         ' Only one field may carry the alias. CurrentAlias names that field, and blank means none.
-        ' The field that owns it may be saved again.
-        If chkLinkedToAlias.Checked = True And mCurrentAlias <> "" And mCurrentAlias <> mFieldName Then
+        ' The field that owned it when the dialog opened may be saved again, under a new name too.
+        If chkLinkedToAlias.Checked = True And mCurrentAlias <> "" And mCurrentAlias <> mOpenedName Then
             MessageBox.Show("Another field already has an alias please clear the old alias before adding a  new one.")
             Exit Sub
         End If

@@ -147,10 +147,21 @@ Public Class PanelTests
             Click(panel, "btnExceptionNew")
         End Using
         Find(Of RadioButton)(panel, "rbReqEnforce").Checked = True
+        ' The field with the alias may be renamed; another field may still not take the alias.
+        Dim fields = Find(Of ListView)(panel, "lvwFieldLayout")
+        fields.Items(1).Selected = True
+        Using New Answers(Fill("txtFieldName", "Elem", "btnUpdate"))
+            Click(panel, "btnFieldEdit")
+        End Using
+        fields.Items(1).Selected = False
+        fields.Items(0).Selected = True
+        Using New Answers(Fill("chkLinkedToAlias", "True", "txtAliasLength", "1", "btnUpdate"), Acknowledge, Sub(f) Click(f, "btnCancel"))
+            Click(panel, "btnFieldEdit")
+        End Using
 
         Dim options = Saved(panel)
-        Assert.Equal({"Discipline|1|False|0", "Element|4|True|2"}, Rows(options, "FieldLayout", "FLName", "FLLength", "FLAlias", "FLAliasLength"))
-        Assert.Equal({"A||Discipline", "WALL|WL|Element"}, Rows(options, "FieldValue", "FVValue", "FVAlias", "FVFieldDef"))
+        Assert.Equal({"Discipline|1|False|0", "Elem|4|True|2"}, Rows(options, "FieldLayout", "FLName", "FLLength", "FLAlias", "FLAliasLength"))
+        Assert.Equal({"A||Discipline", "WALL|WL|Elem"}, Rows(options, "FieldValue", "FVValue", "FVAlias", "FVFieldDef"))
         Assert.Equal({"0", "Defpoints"}, Rows(options, "Exception", ""))
         Assert.Equal({"True|False"}, Rows(options, "Settings", "enforce", "validated"))
     End Sub
@@ -158,9 +169,9 @@ Public Class PanelTests
     <Fact>
     Public Sub LayerImportsReadFieldsValuesAndExceptions()
         Dim panel = PanelOf(New CheckLayers, <CADCheckerOptions/>)
-        ' The alias length is read, unquoted, from the sixth column.
-        Dim fields = TempFile("""NAME"",""LENGTH"",""TYPE"",""ALIASLEN"",""NOTE"",ALEN", """Discipline"",""1"",""1"",""0"","""",0",
-                              """Number"",""2"",""2"",""0"","""",0", """Element"",""4"",""1"",""1"","""",2")
+        ' The alias length is read from the ALIASLEN column.
+        Dim fields = TempFile("""NAME"",""LENGTH"",""TYPE"",""ALIASLEN""", """Discipline"",""1"",""1"",""0""",
+                              """Number"",""2"",""2"",""0""", """Element"",""4"",""1"",""2""")
         Dim values = TempFile("""VALUE"",""ALIAS"",""DESC"",""FIELDNO""", """A"","""",""Architecture"",""1""", """WALL"",""WL"",""Walls"",""3""")
         Dim exceptions = TempFile("""LAYERNAME""", """0""", """Defpoints""")
         Using New Answers(ChooseFile(fields), ChooseFile(values), ChooseFile(exceptions))
