@@ -346,33 +346,25 @@ Partial Public Class CheckTextDimensions
             Dim blk As BlockTable = transaction.GetObject(db.BlockTableId, OpenMode.ForRead)
 
             If blk.Has(BlockName) = False Then Return CheckResult.Failed
-            'get the block instance ID
-            Dim thisBTR As BlockTableRecord = transaction.GetObject(blk(BlockName), OpenMode.ForRead)
 
-            'get all references to block instance
-            Dim objIds As ObjectIdCollection = thisBTR.GetBlockReferenceIds(True, False)
-            ' Direct references only, without forcing validity. Only the attributes of the
-            ' reference found on coptions.Layout are read.
-            If objIds IsNot Nothing And objIds.Count > 0 Then
-                'get all the attributes in the layout's block reference
-                Dim attColl As AttributeCollection = CType(transaction.GetObject(TitleBlockId, OpenMode.ForRead, False), BlockReference).AttributeCollection
+            ' Only the attributes of the reference found on coptions.Layout are read.
+            Dim attColl As AttributeCollection = CType(transaction.GetObject(TitleBlockId, OpenMode.ForRead, False), BlockReference).AttributeCollection
 
-                'loop through the collection getting attribute
-                For Each objID As ObjectId In attColl
-                    Dim ar As AttributeReference = CType(transaction.GetObject(objID, OpenMode.ForRead, False), AttributeReference)
-                    ' Tags match case-insensitively. Blank values and "AS SHOWN" are ignored, and
-                    ' if several SCALE attributes qualify the last one wins.
-                    If ar.Tag.ToUpperInvariant = "SCALE" Then
-                        Dim attVal As String = ar.TextString.Trim
-                        If attVal <> "" And attVal.ToUpperInvariant <> "AS SHOWN" Then 'Assumes is not blank....
-                            ScaleDefinition = attVal
-                        End If
+            'loop through the collection getting attribute
+            For Each objID As ObjectId In attColl
+                Dim ar As AttributeReference = CType(transaction.GetObject(objID, OpenMode.ForRead, False), AttributeReference)
+                ' Tags match case-insensitively. Blank values and "AS SHOWN" are ignored, and
+                ' if several SCALE attributes qualify the last one wins.
+                If ar.Tag.ToUpperInvariant = "SCALE" Then
+                    Dim attVal As String = ar.TextString.Trim
+                    If attVal <> "" And attVal.ToUpperInvariant <> "AS SHOWN" Then 'Assumes is not blank....
+                        ScaleDefinition = attVal
                     End If
-                Next
-            End If
+                End If
+            Next
         End Using
 
-        ' "" when the block has no references or no usable SCALE value.
+        ' "" when the reference has no usable SCALE value.
         Return ScaleDefinition
 
     End Function

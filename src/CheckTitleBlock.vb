@@ -192,72 +192,68 @@ Public Class CheckTitleBlock
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
             ' A missing definition returns HasErrors without adding a CheckError.
             If bt.Has(BlockName) = False Then Return CheckResult.HasErrors
-            Dim btr As BlockTableRecord = tr.GetObject(bt(BlockName), OpenMode.ForRead)
-            Dim arefids As ObjectIdCollection = btr.GetBlockReferenceIds(True, False)
             Dim Attribs As Dictionary(Of String, String) = _Options.Attributes
-            If arefids IsNot Nothing And arefids.Count > 0 Then
-                ' The attributes are read from the title block reference on the checked layout.
-                Dim AttCollection As AttributeCollection = CType(tr.GetObject(TitleBlockId, OpenMode.ForRead, False), BlockReference).AttributeCollection
-                For Each aobjId As ObjectId In AttCollection
-                    Dim AttRef As AttributeReference = tr.GetObject(aobjId, OpenMode.ForRead, False)
-                    Dim tag As String = AttRef.Tag
-                    ' SCALE is handled here and then skipped, so it never reaches the required
-                    ' or drawing-name checks. "AS SHOWN" in any case skips the viewport check
-                    ' entirely.
-                    If tag.ToUpperInvariant = "SCALE" Then
-                        Dim Scale As String = AttRef.TextString.Trim
-                        If Scale <> "" And Scale.ToUpperInvariant <> "AS SHOWN" Then
-                            If CheckViewportScales(db, coptions, Scale) = CheckResult.HasErrors Then result = CheckResult.HasErrors
-                        ElseIf Scale = "" Then
-                            Dim cerror As New CheckError(Me, "Scale value not set.", "STDR_Attribute",
-                                                          "Scale value not not set.", "Check scale and add to title block", coptions.Layout)
-                            ' A blank scale has no automatic fix, because no solver is
-                            ' offered.
-                            cerror.Solvers = Nothing
+            ' The attributes are read from the title block reference on the checked layout.
+            Dim AttCollection As AttributeCollection = CType(tr.GetObject(TitleBlockId, OpenMode.ForRead, False), BlockReference).AttributeCollection
+            For Each aobjId As ObjectId In AttCollection
+                Dim AttRef As AttributeReference = tr.GetObject(aobjId, OpenMode.ForRead, False)
+                Dim tag As String = AttRef.Tag
+                ' SCALE is handled here and then skipped, so it never reaches the required
+                ' or drawing-name checks. "AS SHOWN" in any case skips the viewport check
+                ' entirely.
+                If tag.ToUpperInvariant = "SCALE" Then
+                    Dim Scale As String = AttRef.TextString.Trim
+                    If Scale <> "" And Scale.ToUpperInvariant <> "AS SHOWN" Then
+                        If CheckViewportScales(db, coptions, Scale) = CheckResult.HasErrors Then result = CheckResult.HasErrors
+                    ElseIf Scale = "" Then
+                        Dim cerror As New CheckError(Me, "Scale value not set.", "STDR_Attribute",
+                                                      "Scale value not not set.", "Check scale and add to title block", coptions.Layout)
+                        ' A blank scale has no automatic fix, because no solver is
+                        ' offered.
+                        cerror.Solvers = Nothing
+                        cerror.ObjectId = AttRef.ObjectId
+                        cerror.Layout = coptions.Layout
+                        coptions.CheckErrors.Add(cerror)
+                        result = CheckResult.HasErrors
+                    End If
+                    Continue For
+                End If
+                If Attribs.ContainsKey(tag.ToLowerInvariant) Then
+                    ' Tags found on the block are marked by prefixing their value with
+                    ' "*". Keys in Attribs are lower-case, so the tag is lowered before
+                    ' lookup.
+                    Attribs(tag.ToLowerInvariant) = "*" & AttRef.TextString
+                    ' check there are no blank attributes that are required.
+                    If AttRef.TextString.Trim = "" Then
+                        If _Options.IsRequiredAttribute(tag.ToLowerInvariant) Then
+                            Dim cerror As New CheckError(Me, "Attribute value not set - " & tag, "STDR_Attribute", "Attribute not completed", "The required attribute """ & tag & """ is not completed", coptions.Layout)
+                            cerror.Solvers = New List(Of String) From {"Set Attribute Value"}
                             cerror.ObjectId = AttRef.ObjectId
                             cerror.Layout = coptions.Layout
                             coptions.CheckErrors.Add(cerror)
                             result = CheckResult.HasErrors
                         End If
-                        Continue For
                     End If
-                    If Attribs.ContainsKey(tag.ToLowerInvariant) Then
-                        ' Tags found on the block are marked by prefixing their value with
-                        ' "*". Keys in Attribs are lower-case, so the tag is lowered before
-                        ' lookup.
-                        Attribs(tag.ToLowerInvariant) = "*" & AttRef.TextString
-                        ' check there are no blank attributes that are required.
-                        If AttRef.TextString.Trim = "" Then
-                            If _Options.IsRequiredAttribute(tag.ToLowerInvariant) Then
-                                Dim cerror As New CheckError(Me, "Attribute value not set - " & tag, "STDR_Attribute", "Attribute not completed", "The required attribute """ & tag & """ is not completed", coptions.Layout)
-                                cerror.Solvers = New List(Of String) From {"Set Attribute Value"}
-                                cerror.ObjectId = AttRef.ObjectId
-                                cerror.Layout = coptions.Layout
-                                coptions.CheckErrors.Add(cerror)
-                                result = CheckResult.HasErrors
-                            End If
-                        End If
-                        If AttRef.TextString.Trim <> "" And _Options.IsMatchDrawingNameAttribute(tag.ToLowerInvariant) Then
-                            ' for Drawing name attribute
-                            Dim dwgName As String = db.OriginalFileName
-                            ' This strips the extension and then the folder, so
-                            ' "...\A-101.dwg" becomes "A-101". The file name must contain a
-                            ' ".", or Substring throws.
-                            dwgName = dwgName.Substring(0, dwgName.Trim.LastIndexOf("."))
-                            dwgName = dwgName.Substring(dwgName.LastIndexOf("\") + 1)
-                            If dwgName.Trim <> AttRef.TextString.Trim Then
-                                Dim cerror As New CheckError(Me, "Drawing Name not matching attribute.", "STDR_Attribute",
-                                                              "Drawing name not matching attribute.", "The drawing name and " & tag & " attribute values do not match.", coptions.Layout)
-                                cerror.Solvers = New List(Of String) From {"Set Filename Value"}
-                                cerror.ObjectId = AttRef.ObjectId
-                                cerror.Layout = coptions.Layout
-                                coptions.CheckErrors.Add(cerror)
-                                result = CheckResult.HasErrors
-                            End If
+                    If AttRef.TextString.Trim <> "" And _Options.IsMatchDrawingNameAttribute(tag.ToLowerInvariant) Then
+                        ' for Drawing name attribute
+                        Dim dwgName As String = db.OriginalFileName
+                        ' This strips the extension and then the folder, so
+                        ' "...\A-101.dwg" becomes "A-101". The file name must contain a
+                        ' ".", or Substring throws.
+                        dwgName = dwgName.Substring(0, dwgName.Trim.LastIndexOf("."))
+                        dwgName = dwgName.Substring(dwgName.LastIndexOf("\") + 1)
+                        If dwgName.Trim <> AttRef.TextString.Trim Then
+                            Dim cerror As New CheckError(Me, "Drawing Name not matching attribute.", "STDR_Attribute",
+                                                          "Drawing name not matching attribute.", "The drawing name and " & tag & " attribute values do not match.", coptions.Layout)
+                            cerror.Solvers = New List(Of String) From {"Set Filename Value"}
+                            cerror.ObjectId = AttRef.ObjectId
+                            cerror.Layout = coptions.Layout
+                            coptions.CheckErrors.Add(cerror)
+                            result = CheckResult.HasErrors
                         End If
                     End If
-                Next
-            End If
+                End If
+            Next
         End Using
         Return result
 #End Region
