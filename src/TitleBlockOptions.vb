@@ -136,7 +136,7 @@ Public Class TitleBlockOptions
         For Each item As ListViewItem In lstNames.Items
             ' A row added by New or by Import has no layout subitem, and is written empty.
             NamesNode.Add(New XElement("Name",
-                                       New XAttribute("layoutname", If(item.SubItems.Count > 1, item.SubItems(1).Text, "")),
+                                       New XAttribute("layoutname", LayoutNameOf(item)),
                                        item.Text))
         Next
         Dim AttributesNode = New XElement("Attributes")
@@ -216,7 +216,7 @@ Public Class TitleBlockOptions
     Private Sub cmdEditName_Click(sender As Object, e As EventArgs) Handles cmdEditName.Click
         ' Launch dialog to edit the selected title block
         If Me.lstNames.SelectedItems.Count > 0 Then
-            Dim form As New TBLockNameForm(Me.lstNames.SelectedItems(0).Text, If(Me.lstNames.SelectedItems(0).SubItems.Count > 1, Me.lstNames.SelectedItems(0).SubItems(1).Text, ""))
+            Dim form As New TBLockNameForm(Me.lstNames.SelectedItems(0).Text, LayoutNameOf(Me.lstNames.SelectedItems(0)))
             If form.ShowDialog(Me) = DialogResult.OK Then
                 Me.lstNames.SelectedItems(0).Text = form.TBlockName
             End If
@@ -360,7 +360,13 @@ Public Class TitleBlockOptions
     ''' </summary>
     Friend Function GetLayoutName(ByVal tblock As String) As String
         ' Return the layout to set based on the title block being inserted
-        Dim row As ListViewItem = (From item As ListViewItem In Me.lstNames.Items Where item.Text.ToLowerInvariant = tblock.ToLowerInvariant Select item).First
+        Return LayoutNameOf((From item As ListViewItem In Me.lstNames.Items Where item.Text.ToLowerInvariant = tblock.ToLowerInvariant Select item).First)
+    End Function
+
+    ''' <summary>
+    ''' A name row's layout subitem; "" for a row added by New or by Import, which has none.
+    ''' </summary>
+    Private Shared Function LayoutNameOf(ByVal row As ListViewItem) As String
         Return If(row.SubItems.Count > 1, row.SubItems(1).Text, "")
     End Function
 
