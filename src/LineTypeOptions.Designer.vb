@@ -114,7 +114,7 @@ Partial Class LineTypeOptions
         '
         'OpenFileDialog
         '
-        Me.OpenFileDialog.DefaultExt = "*.lin"
+        Me.OpenFileDialog.DefaultExt = "lin"
         Me.OpenFileDialog.Filter = "AutoCAD LineType Definition|*.lin"
         Me.OpenFileDialog.Title = "Import Line Types"
         '

@@ -126,9 +126,9 @@ Public Class LineTypeOptions
     Private Sub cmdEdit_Click(sender As Object, e As EventArgs) Handles cmdEdit.Click
         If lstLineTypes.SelectedItems.Count > 0 Then
             ' Built-in defaults are read-only.
-            If lstLineTypes.SelectedItems(0).Text = "CONTINUOUS" Or
-                lstLineTypes.SelectedItems(0).Text = "BYLAYER" Or
-                lstLineTypes.SelectedItems(0).Text = "BYBLOCK" Then
+            If lstLineTypes.SelectedItems(0).Text.ToUpper = "CONTINUOUS" Or
+                lstLineTypes.SelectedItems(0).Text.ToUpper = "BYLAYER" Or
+                lstLineTypes.SelectedItems(0).Text.ToUpper = "BYBLOCK" Then
                 MessageBox.Show("Default linetypes cannot be changed.")
                 Exit Sub
             End If
@@ -157,17 +157,19 @@ Public Class LineTypeOptions
         If OpenFileDialog.ShowDialog(Me) = DialogResult.OK Then
             ' An import replaces the whole list.
             lstLineTypes.Items.Clear()
-            Dim scan As New StreamReader(OpenFileDialog.FileName)
-            Dim currentline As String
-            While Not scan.EndOfStream
-                currentline = scan.ReadLine
-                ' Only header lines starting with "*" are read, as "*NAME,description":
-                ' "*DASHED,Dashed line" gives DASHED and "Dashed line".
-                If currentline.StartsWith("*") Then
-                    lstLineTypes.Items.Add(currentline.Substring(1, currentline.IndexOf(",") - 1)).SubItems.Add(currentline.Substring(currentline.IndexOf(",") + 1))
-                End If
-            End While
-            scan.Close()
+            Using scan As New StreamReader(OpenFileDialog.FileName)
+                Dim currentline As String
+                While Not scan.EndOfStream
+                    currentline = scan.ReadLine
+                    ' Only header lines starting with "*" are read, as "*NAME,description":
+                    ' "*DASHED,Dashed line" gives DASHED and "Dashed line", and "*DASHED" with no
+                    ' description gives DASHED and "".
+                    If currentline.StartsWith("*") Then
+                        Dim header() As String = currentline.Substring(1).Split(New Char() {","c}, 2)
+                        lstLineTypes.Items.Add(header(0)).SubItems.Add(If(header.Length > 1, header(1), ""))
+                    End If
+                End While
+            End Using
             ' The defaults are added after reading the file, whatever it contained.
             lstLineTypes.Items.Add("BYLAYER").SubItems.Add("Standard Internal Linetype")
             lstLineTypes.Items.Add("BYBLOCK").SubItems.Add("Standard Internal Linetype")

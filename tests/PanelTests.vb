@@ -10,6 +10,7 @@ Public Class PanelTests
     Public Sub LineTypesPanelLoadsEditsThroughItsDialogAndSaves()
         Dim panel = PanelOf(New CheckLineTypes, <CADCheckerOptions><Options module="Line Types">
                                                                        <LineType name="DASHED" description="Dashed"/>
+                                                                       <LineType name="Continuous" description="Solid"/>
                                                                    </Options></CADCheckerOptions>)
         Using New Answers(Sub(f) Click(f, "btnOK"), Acknowledge,
                           Sub(f)
@@ -27,19 +28,27 @@ Public Class PanelTests
                           End Sub)
             Click(panel, "cmdEdit")
         End Using
+        ' A default loaded in another case is refused as well: a message, not the dialog.
+        list.SelectedItems(0).Selected = False
+        list.FindItemWithText("Continuous").Selected = True
+        Using New Answers(Fill("txtName", "SOLID", "btnOK"))
+            Click(panel, "cmdEdit")
+        End Using
         Assert.Equal({"BYBLOCK|Standard Internal Linetype", "BYLAYER|Standard Internal Linetype",
-                      "CONTINUOUS|Standard Internal Linetype", "DASHED|Dashed line", "HIDDEN|Hidden"},
+                      "Continuous|Solid", "DASHED|Dashed line", "HIDDEN|Hidden"},
                      Saved(panel).Elements("LineType").Select(Function(e) e.@name & "|" & e.@description))
     End Sub
 
     <Fact>
     Public Sub LineTypesImportReadsTheHeaderLinesOfALineTypeFile()
         Dim panel = PanelOf(New CheckLineTypes, <CADCheckerOptions/>)
-        Dim file = TempFile("*DASHED,Dashed __ __", "A,.5,-.25", "*CENTER,Center ____ _ ____", "A,1.25,-.25,.25,-.25")
+        ' A header without a description is read too.
+        Dim file = TempFile("*DASHED,Dashed __ __", "A,.5,-.25", "*CENTER,Center ____ _ ____", "A,1.25,-.25,.25,-.25", "*BORDER", "A,.5,-.25,.5")
         Using New Answers(ChooseFile(file))
             Click(panel, "cmdImport")
         End Using
-        Assert.Equal({"BYBLOCK", "BYLAYER", "CENTER", "CONTINUOUS", "DASHED"}, Saved(panel).Elements("LineType").Select(Function(e) e.@name))
+        Assert.Equal({"BORDER|", "BYBLOCK|Standard Internal Linetype", "BYLAYER|Standard Internal Linetype", "CENTER|Center ____ _ ____",
+                      "CONTINUOUS|Standard Internal Linetype", "DASHED|Dashed __ __"}, Saved(panel).Elements("LineType").Select(Function(e) e.@name & "|" & e.@description))
     End Sub
     Private Function Rows(parent As XElement, name As String, ParamArray attributes As String()) As IEnumerable(Of String)
         Return parent.Descendants(name).Select(Function(e) String.Join("|", attributes.Select(Function(a) If(a = "", e.Value, e.Attribute(a).Value))))
