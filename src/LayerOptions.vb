@@ -600,7 +600,7 @@ Public Class LayerOptions
             btnExcpetionDelete.Enabled = False
         End If
 
-        btnExceptionNew.Enabled = True
+        btnExceptionNew.Enabled = IcanEdit
         btnFieldEdit.Enabled = False
         btnFieldDelete.Enabled = False
         btnFieldValueEdit.Enabled = False
@@ -709,6 +709,7 @@ Public Class LayerOptions
     Private Sub btnImportExceptions_Click(sender As Object, e As EventArgs) Handles btnImportExceptions.Click
         OpenFileDialog1.FileName = "Layer_Except.txt"
         If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            Dim before() As ListViewItem = lvwExceptions.Items.Cast(Of ListViewItem).ToArray()
             Try
                 ' The current exceptions are replaced, and only the LAYERNAME column is used.
                 lvwExceptions.Items.Clear()
@@ -724,7 +725,7 @@ Public Class LayerOptions
 
                         ' A plain comma split, so a quoted value that contains a comma is broken
                         ' into extra columns. A row with fewer columns than the header throws and
-                        ' ends the import.
+                        ' fails the import, which puts back the exceptions from before it.
                         arr = sr.ReadLine().Split(New Char() {Chr(44)})
                         For i As Integer = 0 To Header.Count - 1
                             ColVal = Replace(arr(i), Chr(34), "")
@@ -738,7 +739,9 @@ Public Class LayerOptions
                 End Using
 
             Catch ex As Exception
-
+                lvwExceptions.Items.Clear()
+                lvwExceptions.Items.AddRange(before)
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
         End If
 
@@ -750,9 +753,10 @@ Public Class LayerOptions
         Dim nItem As LayerData = Nothing
         OpenFileDialog1.FileName = "Layer_Data.txt"
         If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            Dim before As New List(Of LayerData)(mFieldValueList)
             Try
-                ' Existing values are cleared before the file is read. A bad row stops the import,
-                ' and the rows read before it are kept.
+                ' Existing values are cleared before the file is read. A bad row fails the import,
+                ' and the values from before it are put back.
                 mFieldValueList.Clear()
                 Dim ColVal As String
                 ' This file is read in the system default code page, while the other two imports
@@ -792,8 +796,13 @@ Public Class LayerOptions
                     Loop
                 End Using
             Catch ex As Exception
-
+                mFieldValueList.Clear()
+                mFieldValueList.AddRange(before)
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
+            ' The rows shown hold positions in the old list, so they are shown again from the new one.
+            lvwFieldValues.Items.Clear()
+            If lbFieldValueTypes.SelectedIndex >= 0 Then UpdateFieldValues(CStr(lbFieldValueTypes.SelectedItem))
         End If
 
     End Sub
@@ -803,6 +812,7 @@ Public Class LayerOptions
         Dim nItem As ListViewItem = Nothing
         OpenFileDialog1.FileName = "Layer_Def.txt"
         If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            Dim before() As ListViewItem = lvwFieldLayout.Items.Cast(Of ListViewItem).ToArray()
             Try
                 ' Only the field layout is replaced. Existing field values keep their old field
                 ' names and stay in mFieldValueList.
@@ -853,7 +863,10 @@ Public Class LayerOptions
                     lbFieldValueTypes.Items.Add(Item.Text)
                 Next
             Catch ex As Exception
-
+                ' The field layout from before the import is put back.
+                lvwFieldLayout.Items.Clear()
+                lvwFieldLayout.Items.AddRange(before)
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
         End If
     End Sub

@@ -56,6 +56,7 @@ Partial Class frmFieldDefinition
         '
         'cmbFieldType
         '
+        Me.cmbFieldType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbFieldType.FormattingEnabled = True
         Me.cmbFieldType.Location = New System.Drawing.Point(99, 72)
         Me.cmbFieldType.Name = "cmbFieldType"

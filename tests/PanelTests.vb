@@ -173,6 +173,11 @@ Public Class PanelTests
         Assert.Equal({"A||Discipline", "WALL|WL|Elem"}, Rows(options, "FieldValue", "FVValue", "FVAlias", "FVFieldDef"))
         Assert.Equal({"0", "Defpoints"}, Rows(options, "Exception", ""))
         Assert.Equal({"True|False"}, Rows(options, "Settings", "enforce", "validated"))
+
+        ' Read-only, selecting an exception does not offer New.
+        CType(panel, IOptions).ClearEdit()
+        Find(Of ListView)(panel, "lvwExceptions").Items(1).Selected = True
+        Assert.False(Find(Of Button)(panel, "btnExceptionNew").Enabled)
     End Sub
 
     <Fact>
@@ -193,6 +198,24 @@ Public Class PanelTests
                      Rows(options, "FieldLayout", "FLName", "FLLength", "FLType", "FLAlias", "FLAliasLength"))
         Assert.Equal({"A||Discipline", "WALL|WL|Element"}, Rows(options, "FieldValue", "FVValue", "FVAlias", "FVFieldDef"))
         Assert.Equal({"0", "Defpoints"}, Rows(options, "Exception", ""))
+
+        ' Values imported while a field is shown are shown anew, so Delete removes the row picked.
+        Find(Of ListBox)(panel, "lbFieldValueTypes").SelectedItem = "Element"
+        values = TempFile("""VALUE"",""ALIAS"",""DESC"",""FIELDNO""", """B"","""",""Building"",""1""", """C"","""",""Civil"",""1""", """ROAD"",""RD"",""Roads"",""3""")
+        ' An empty file leaves each list as it was, and says so.
+        Dim empty = TempFile()
+        Using New Answers(ChooseFile(values), ChooseFile(empty), Acknowledge, ChooseFile(empty), Acknowledge, ChooseFile(empty), Acknowledge)
+            Click(panel, "btnImportFieldValues")
+            Click(panel, "btnImportExceptions")
+            Click(panel, "btnImportFieldTypes")
+            Click(panel, "btnImportFieldValues")
+        End Using
+        Find(Of ListView)(panel, "lvwFieldValues").Items(0).Selected = True
+        Click(panel, "btnFieldValueDelete")
+        options = Saved(panel)
+        Assert.Equal({"B", "C"}, Rows(options, "FieldValue", "FVValue"))
+        Assert.Equal({"0", "Defpoints"}, Rows(options, "Exception", ""))
+        Assert.Equal({"Discipline", "Number", "Element"}, Rows(options, "FieldLayout", "FLName"))
     End Sub
 
     <Fact>
