@@ -374,22 +374,23 @@ Public Class CheckEntities
                         Dim lLayers As List(Of String) = _Options.GetLayerDefinitions(tLayers)
                         Dim lValid = GetValidLayers(lLayers)
                         If lValid.Count > 0 Then
-                            Dim frm As New frmChangeEntityLayerName("", tLayer, lValid)
-                            ' The dialog runs while the document lock and transaction are held; if
-                            ' it is cancelled nothing is committed and the error keeps its state.
-                            If frm.ShowDialog() = DialogResult.OK Then
+                            Using frm As New frmChangeEntityLayerName("", tLayer, lValid)
+                                ' The dialog runs while the document lock and transaction are held; if
+                                ' it is cancelled nothing is committed and the error keeps its state.
+                                If frm.ShowDialog() = DialogResult.OK Then
 
-                                tNewLayer = frm.NewLayerName
-                                verts.UpgradeOpen()
-                                ' Throws KeyNotFound if the chosen name is not a layer in this
-                                ' drawing, and OnLockedLayer if the entity's layer is locked;
-                                ' without Commit the change is rolled back when the transaction is
-                                ' disposed.
-                                verts.Layer = tNewLayer
-                                tr.Commit()
-                                checkError.Description = "Entity layer has been  updated."
-                                checkError.Solved = SolvedState.Solved
-                            End If
+                                    tNewLayer = frm.NewLayerName
+                                    verts.UpgradeOpen()
+                                    ' Throws KeyNotFound if the chosen name is not a layer in this
+                                    ' drawing, and OnLockedLayer if the entity's layer is locked;
+                                    ' without Commit the change is rolled back when the transaction is
+                                    ' disposed.
+                                    verts.Layer = tNewLayer
+                                    tr.Commit()
+                                    checkError.Description = "Entity layer has been  updated."
+                                    checkError.Solved = SolvedState.Solved
+                                End If
+                            End Using
                         Else
                             MessageBox.Show("No valid layers have been created for this entity.")
                         End If
@@ -417,8 +418,8 @@ Public Class CheckEntities
 
 
     ''' <summary>
-    ''' Returns drawing layer names, XRef prefix removed, that match any Like pattern in LayerDef;
-    ''' names are matched in the case stored in the drawing.
+    ''' Returns the drawing's own layer names that match any Like pattern in LayerDef, each once;
+    ''' as in the check, names and patterns are matched in upper case.
     ''' </summary>
     Public Function GetValidLayers(LayerDef As List(Of String)) As List(Of String)
         Dim lRet As New List(Of String)
@@ -428,7 +429,6 @@ Public Class CheckEntities
             Dim db As Database = HostApplicationServices.WorkingDatabase
 
             Dim tValue As String = ""
-            Dim tXRef As String
             Using acTrans As Transaction = db.TransactionManager.StartTransaction()
                 Dim layerTable As LayerTable = acTrans.GetObject(db.LayerTableId, OpenMode.ForRead)
 
@@ -436,17 +436,12 @@ Public Class CheckEntities
                 For Each layerId As ObjectId In layerTable
                     tValue = CType(acTrans.GetObject(layerId, OpenMode.ForRead), LayerTableRecord).Name
 
-                    If tValue.Contains("|") Then
-                        '/Remove the XRef name from the layer name to be checked
-                        tXRef = tValue.Substring(0, tValue.IndexOf("|"))
-                        ' Stripping the XRef prefix means a layer "X|WALLS" is offered as "WALLS";
-                        ' if no host layer has that name, setting it later throws KeyNotFound. A
-                        ' name matching several patterns is added once per pattern.
-                        tValue = tValue.Substring(tValue.IndexOf("|") + 1)
-                    End If
+                    ' A layer "X|WALLS" belongs to the external reference X, and an entity of
+                    ' this drawing cannot be put on it, so it is not offered.
+                    If tValue.Contains("|") Then Continue For
 
                     For Each lp In LayerDef
-                        If tValue Like lp Then
+                        If tValue.ToUpper Like lp.ToUpper AndAlso Not lRet.Contains(tValue) Then
                             lRet.Add(tValue)
                         End If
                     Next

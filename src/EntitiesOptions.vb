@@ -180,7 +180,7 @@ Public Class EntitiesOptions
                 ' A negative position means no entity was chosen, and no row is added.
                 If EntityForm.EntityPosisiton >= 0 Then
                     Dim lvi As New ListViewItem
-                    lvi.Text = EntityList(EntityForm.EntityPosisiton).VisibleName.ToUpper
+                    lvi.Text = EntityList(EntityForm.EntityPosisiton).UserName
                     lvi.Tag = EntityForm.EntityPosisiton
                     lvi.SubItems.Add(EntityForm.LayerName)
                     lvEntityOnLayers.Items.Add(lvi)
@@ -205,7 +205,7 @@ Public Class EntitiesOptions
                     If EntityForm.EntityPosisiton >= 0 Then
                         With lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0))
 
-                            .Text = EntityList(EntityForm.EntityPosisiton).VisibleName.ToUpper
+                            .Text = EntityList(EntityForm.EntityPosisiton).UserName
                             .Tag = EntityForm.EntityPosisiton
                             .SubItems(1).Text = EntityForm.LayerName
 
@@ -253,9 +253,10 @@ Public Class EntitiesOptions
         OpenFileDialog1.FileName = "Entities.txt"
         If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
             FilePath = OpenFileDialog1.FileName
+            Dim before() As ListViewItem = lvEntityOnLayers.Items.Cast(Of ListViewItem).ToArray()
             Try
-                ' The list is emptied before reading. A failure part-way leaves only the rows read
-                ' so far.
+                ' The list is emptied before reading. A failure part-way puts back the rows from
+                ' before the import.
                 lvEntityOnLayers.Items.Clear()
                 Using sr As New IO.StreamReader(FilePath)
                     Dim record() As String
@@ -263,7 +264,7 @@ Public Class EntitiesOptions
                     Dim SingleRecord As String
                     ' The first line is a header. Quotes are stripped and the column names
                     ' upper-cased, so ETYPE and LAYERNAME are found by name in any order. An empty
-                    ' file makes ReadLine return Nothing and ends the import.
+                    ' file makes ReadLine return Nothing and fails the import.
                     record = sr.ReadLine.Split(",")
 
                     For i As Integer = 0 To record.Count - 1
@@ -274,7 +275,7 @@ Public Class EntitiesOptions
 
                     Do While Not sr.EndOfStream
                         s = sr.ReadLine.Split(",")
-                        ' A data line with fewer fields than the header throws and stops the
+                        ' A data line with fewer fields than the header throws and fails the
                         ' import. A plain comma split means quoted commas are not kept together.
                         For i As Integer = 0 To record.Count - 1
                             sOut = Replace(s(i), """", "")
@@ -300,7 +301,9 @@ Public Class EntitiesOptions
                 End Using
 
             Catch ex As Exception
-
+                lvEntityOnLayers.Items.Clear()
+                lvEntityOnLayers.Items.AddRange(before)
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
 
         End If
@@ -311,7 +314,7 @@ Public Class EntitiesOptions
         Dim lst As New List(Of String)
         For Each lvi As ListViewItem In lvEntityOnLayers.Items
             ' The comparison is exact and case-sensitive on trimmed text. Rows from New hold
-            ' upper-case names.
+            ' the catalogue's user names, as loaded rows do.
             If lvi.Text.Trim = EntityType Then
                 lst.Add(lvi.SubItems(1).Text.Trim)
             End If

@@ -40,8 +40,8 @@ Friend Class frmChangeEntityLayerName
 
         For Each mTempStr In Me.cmbDefinitions.Items
             ' Like treats each definition as a pattern, so "A-WALL-01" matches "A-WALL-##". The
-            ' untrimmed text is tested here, while NewLayerName returns it trimmed.
-            If Me.txtNewLayerName.Text Like mTempStr Then
+            ' trimmed text is tested, the name that NewLayerName returns.
+            If Me.NewLayerName Like mTempStr Then
                 mLayerDefExists = True
             End If
         Next

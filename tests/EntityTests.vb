@@ -25,6 +25,8 @@ Public Class EntityTests
                                <Layer name="A-WALL2"/>
                                <Layer name="LOCKED" locked="True"/>
                                <Layer name="SITE|A-WALL5"/>
+                               <Layer name="SITE|A-WALL2"/>
+                               <Layer name="a-wall3"/>
                                <Block name="DOOR"><Line layer="X-DOOR" color="2"/></Block>
                                <Block name="SITE|PLAN"><Line layer="SITE|X"/></Block>
                                <Layout name="Model">
@@ -85,15 +87,21 @@ Public Class EntityTests
         Dim errors = RunCheck(checker, "Layout1")
         checker.Solve(errors(1), "Set LineType to ByLayer")
         checker.Solve(errors(3), "Set Colour to ByLayer")
+        ' The dialog offers the drawing's own layers that a rule matches in any case, each once.
+        Dim dialog As Form = Nothing
         Using New Answers(Sub(f)
-                              Find(Of ComboBox)(f, "cmbDefinitions").SelectedItem = "A-WALL2"
+                              dialog = f
+                              Dim layers = Find(Of ComboBox)(f, "cmbDefinitions")
+                              Assert.Equal({"A-WALL", "A-WALL2", "a-wall3", "B-CORE"}, layers.Items.Cast(Of String))
+                              layers.SelectedItem = "a-wall3"
                               Click(f, "btnChange")
                           End Sub)
             checker.Solve(errors(2), "Set Correct Layer")
         End Using
 
         Assert.All({errors(1), errors(2), errors(3)}, Sub(e) Assert.Equal(SolvedState.Solved, e.Solved))
-        Assert.Equal("A-WALL2", EntitiesOf("Model")(1).Layer)
+        Assert.Equal("a-wall3", EntitiesOf("Model")(1).Layer)
+        Assert.True(dialog.IsDisposed)
         Assert.Equal({"Colour not ByLayer - 1", "Colour not ByLayer - 1", "LINE On wrong layer"}, Definitions(RunCheck(checker, "Layout1")))
     End Sub
 
@@ -108,21 +116,21 @@ Public Class EntityTests
         Assert.Contains("locked layer", locked.Description)
         Assert.False(EntitiesOf("Layout1")(1).Color.IsByLayer)
 
-        ' A name that is offered from an external reference but is no layer of the drawing; before it,
-        ' one that was not offered.
+        ' A name that was not offered is refused; an offered one typed with spaces around it is
+        ' taken, and the locked layer then refuses the move.
         Dim answers As New Answers(Sub(f)
                                        SetText(f, "txtNewLayerName", "B-WALL")
                                        Click(f, "btnChange")
                                    End Sub, Acknowledge,
                                    Sub(f)
-                                       Find(Of ComboBox)(f, "cmbDefinitions").SelectedItem = "A-WALL5"
+                                       SetText(f, "txtNewLayerName", " A-WALL2 ")
                                        Click(f, "btnChange")
                                    End Sub)
         Using answers
-            checker.Solve(errors(2), "Set Correct Layer")
+            checker.Solve(errors(5), "Set Correct Layer")
         End Using
         Assert.Equal(0, answers.Left)
-        Assert.Contains("Expected layer does  not exist", errors(2).Description)
-        Assert.Equal("A-TEXT", EntitiesOf("Model")(1).Layer)
+        Assert.Contains("locked layer", errors(5).Description)
+        Assert.Equal("LOCKED", EntitiesOf("Layout1")(1).Layer)
     End Sub
 End Class

@@ -229,18 +229,20 @@ Public Class PanelTests
                             <EntityValues>
                                 <EntityValue acentity="AcDbLine" code="LINE" user="LINE" type="Line" VisibleName="Line"/>
                                 <EntityValue acentity="AcDbText" code="TEXT" user="TEXT" type="Text" VisibleName="Text"/>
+                                <EntityValue acentity="AcDbMText" code="MTEXT" user="MTEXT" type="MText" VisibleName="Multiline Text"/>
                             </EntityValues>
                         </CADCheckerOptions>
         Dim panel = PanelOf(New CheckEntities, standards)
-        Using New Answers(Fill("btnOK"), Acknowledge, Fill("cmbEntity", "LINE", "txtLayer", "A-WALL*", "btnOK"))
+        ' A row added with New is saved under the catalogue's user name, which the check compares.
+        Using New Answers(Fill("btnOK"), Acknowledge, Fill("cmbEntity", "MULTILINE TEXT", "txtLayer", "A-TEXT*", "btnOK"))
             Click(panel, "btnNew")
         End Using
         Find(Of CheckBox)(panel, "chkColourByLayer").Checked = False
 
         Dim options = Saved(panel)
         Assert.Equal({"False|True|False"}, Rows(options, "Settings", "colourbylayer", "linetypebylayer", "checkblocks"))
-        Assert.Equal({"TEXT|A-TEXT*", "LINE|A-WALL*"}, Rows(options, "EntityData", "user", "layer"))
-        Assert.Equal({"LINE|Line", "TEXT|Text"}, Rows(CType(panel, IOptions).SaveAdditionalOptions(), "EntityValue", "user", "VisibleName"))
+        Assert.Equal({"TEXT|A-TEXT*", "MTEXT|A-TEXT*"}, Rows(options, "EntityData", "user", "layer"))
+        Assert.Equal({"LINE|Line", "TEXT|Text", "MTEXT|Multiline Text"}, Rows(CType(panel, IOptions).SaveAdditionalOptions(), "EntityValue", "user", "VisibleName"))
     End Sub
 
     <Fact>
@@ -255,6 +257,10 @@ Public Class PanelTests
         Find(Of ListView)(panel, "lvEntityOnLayers").Items(3).Selected = True
         Using New Answers(Fill("txtLayer", "A-T*", "btnOK"))
             Click(panel, "btnEdit")
+        End Using
+        ' A file with a short row leaves the rows as they were, and says so.
+        Using New Answers(ChooseFile(TempFile("""ETYPE"",""LAYERNAME""", """LINE""")), Acknowledge)
+            Click(panel, "btnImport")
         End Using
         ' LAYERNAME comes first here, so each row takes the type of the row before it.
         Assert.Equal({"|X", "LINE|A-WALL*", "LINE|A-TEXT*", "TEXT|A-T*"}, Rows(Saved(panel), "EntityData", "user", "layer"))
