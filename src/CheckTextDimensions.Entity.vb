@@ -99,7 +99,7 @@ Partial Public Class CheckTextDimensions
                        If TypeOf ent Is MText Then
                            ' Every width written into the contents takes the new value.
                            Dim mtext As MText = DirectCast(ent, MText)
-                           mtext.Contents = Regex.Replace(mtext.Contents, "\\[Ww][^;]*;", "\W" & Convert.ToDouble(value).ToString & ";")
+                           mtext.Contents = Regex.Replace(mtext.Contents, "\\[Ww][^;]*;", "\W" & Convert.ToDouble(value).ToString(Globalization.CultureInfo.InvariantCulture) & ";")
                        Else
                            DirectCast(ent, DBText).WidthFactor = Convert.ToDouble(value)
                        End If
@@ -116,6 +116,7 @@ Partial Public Class CheckTextDimensions
                        Let factor = scale.Substring(scale.LastIndexOf(":") + 1).Trim
                        Where Double.TryParse(factor, 0.0)
                        From height In heights
+                       Where Double.TryParse(height.Trim, 0.0)
                        Select scaled = (Convert.ToDouble(height.Trim) * Convert.ToDouble(factor)).ToString).ToList
         End If
         ChangeText(checkError, "Change Text Height", "Text Height", heights,

@@ -29,10 +29,11 @@ Partial Public Class CheckTextDimensions
         Dim Scale As String
         Dim ScaleList As New Dictionary(Of ObjectId, String())
 
-        ' An empty result means no accepted title block was found on coptions.Layout. Parts then
-        ' stays Nothing and CheckEntity receives Nothing.
+        ' An empty result means no accepted title block was found on coptions.Layout, or that the
+        ' check was cancelled. Parts then stays Nothing and CheckEntity receives Nothing.
         Dim TitleBlockId As ObjectId = ObjectId.Null
         Scale = CheckTitleBlockExists(db, coptions, TitleBlockId)
+        If coptions.CancelCheck Then Return CheckResult.Cancelled
         ScaleArray = ""
         Dim Parts() As String = Nothing
         If Scale <> "" Then
@@ -196,6 +197,7 @@ Partial Public Class CheckTextDimensions
                 If tType.Substring(0, 1) = "{" Then
                     ' For "\W0.80;" the text up to the next ";" is "0.80", stored as "0.8000".
                     ' "\W1.0;" and "\W1;" both give "1.0000", so they compare equal as strings.
+                    ' The contents always write a point, whatever the culture.
                     For checkerText As Integer = 0 To tType.Length - 2 Step 1
                         If tType.Substring(checkerText, 2).ToUpper = "\W" Then
                             P1 = checkerText + 2
@@ -204,7 +206,7 @@ Partial Public Class CheckTextDimensions
                         If Lstart = True Then
                             If tType.Substring(checkerText, 1) = ";" Then
                                 strPhrase = tType.Substring(P1, checkerText - P1)
-                                WidthList.Add(Convert.ToDouble(strPhrase).ToString("0.0000"))
+                                WidthList.Add(Convert.ToDouble(strPhrase, Globalization.CultureInfo.InvariantCulture).ToString("0.0000"))
                                 Lstart = False
                             End If
                         End If
@@ -324,7 +326,7 @@ Partial Public Class CheckTextDimensions
                 End If
                 If coptions.CancelCheck Then
                     transaction.Dispose()
-                    Return CheckResult.Cancelled
+                    Return ""
                 End If
             Next
 

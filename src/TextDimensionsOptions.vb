@@ -54,6 +54,7 @@ Public Class TextDimensionsOptions
             Me.lbTextWidths.Items.Clear()
             Me.lbTextStyles.Items.Clear()
             Me.lbTextFonts.Items.Clear()
+            mTitleBlockList.Clear()
 
             ' A missing group element yields an empty sequence, so that list simply stays empty.
             Dim xTextHeights As IEnumerable(Of XElement) = options.Elements("TextHeights").Elements("TextHeight")
@@ -222,11 +223,12 @@ Public Class TextDimensionsOptions
     Private Sub btnTHNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTHNew.Click
 
         Try
-            Dim frmTextSize As New frmTextSize("Text Height")
-            If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                ' Added without a duplicate check, and the Sorted list places it in order.
-                Me.lbTextHeights.Items.Add(frmTextSize.TextValue)
-            End If
+            Using frmTextSize As New frmTextSize("Text Height")
+                If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    ' Added without a duplicate check, and the Sorted list places it in order.
+                    Me.lbTextHeights.Items.Add(frmTextSize.TextValue)
+                End If
+            End Using
         Catch ex As Exception
 
         End Try
@@ -235,12 +237,13 @@ Public Class TextDimensionsOptions
 
         Try
             If Me.lbTextHeights.SelectedIndices.Count > 0 Then
-                Dim frmTextSize As New frmTextSize("Text Height")
-                ' The default single selection means SelectedIndices(0) is the only selected item.
-                frmTextSize.TextValue = Me.lbTextHeights.Items(Me.lbTextHeights.SelectedIndices(0))
-                If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    Me.lbTextHeights.Items(Me.lbTextHeights.SelectedIndices(0)) = frmTextSize.TextValue
-                End If
+                Using frmTextSize As New frmTextSize("Text Height")
+                    ' The default single selection means SelectedIndices(0) is the only selected item.
+                    frmTextSize.TextValue = Me.lbTextHeights.Items(Me.lbTextHeights.SelectedIndices(0))
+                    If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        Me.lbTextHeights.Items(Me.lbTextHeights.SelectedIndices(0)) = frmTextSize.TextValue
+                    End If
+                End Using
             End If
         Catch ex As Exception
 
@@ -249,10 +252,11 @@ Public Class TextDimensionsOptions
     Private Sub btnTWNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTWNew.Click
 
         Try
-            Dim frmTextSize As New frmTextSize("Text Width")
-            If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Me.lbTextWidths.Items.Add(frmTextSize.TextValue)
-            End If
+            Using frmTextSize As New frmTextSize("Text Width")
+                If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    Me.lbTextWidths.Items.Add(frmTextSize.TextValue)
+                End If
+            End Using
         Catch ex As Exception
 
         End Try
@@ -261,11 +265,12 @@ Public Class TextDimensionsOptions
 
         Try
             If Me.lbTextWidths.SelectedIndices.Count > 0 Then
-                Dim frmTextSize As New frmTextSize("Text Height")
-                frmTextSize.TextValue = Me.lbTextWidths.Items(Me.lbTextWidths.SelectedIndices(0))
-                If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    Me.lbTextWidths.Items(Me.lbTextWidths.SelectedIndices(0)) = frmTextSize.TextValue
-                End If
+                Using frmTextSize As New frmTextSize("Text Height")
+                    frmTextSize.TextValue = Me.lbTextWidths.Items(Me.lbTextWidths.SelectedIndices(0))
+                    If frmTextSize.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        Me.lbTextWidths.Items(Me.lbTextWidths.SelectedIndices(0)) = frmTextSize.TextValue
+                    End If
+                End Using
             End If
         Catch ex As Exception
 
@@ -292,10 +297,11 @@ Public Class TextDimensionsOptions
     Private Sub btnTSNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTSNew.Click
 
         Try
-            Dim frmTextValues As New frmTextValues("Text Style")
-            If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Me.lbTextStyles.Items.Add(frmTextValues.TextValue)
-            End If
+            Using frmTextValues As New frmTextValues("Text Style")
+                If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    Me.lbTextStyles.Items.Add(frmTextValues.TextValue)
+                End If
+            End Using
         Catch ex As Exception
 
         End Try
@@ -303,10 +309,11 @@ Public Class TextDimensionsOptions
     Private Sub btnTFNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTFNew.Click
 
         Try
-            Dim frmTextValues As New frmTextValues("Text Font")
-            If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                Me.lbTextFonts.Items.Add(frmTextValues.TextValue)
-            End If
+            Using frmTextValues As New frmTextValues("Text Font")
+                If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    Me.lbTextFonts.Items.Add(frmTextValues.TextValue)
+                End If
+            End Using
         Catch ex As Exception
 
         End Try
@@ -315,11 +322,12 @@ Public Class TextDimensionsOptions
 
         Try
             If Me.lbTextStyles.SelectedIndices.Count > 0 Then
-                Dim frmTextValues As New frmTextValues("Text Style")
-                frmTextValues.TextValue = Me.lbTextStyles.Items(Me.lbTextStyles.SelectedIndices(0))
-                If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    Me.lbTextStyles.Items(Me.lbTextStyles.SelectedIndices(0)) = frmTextValues.TextValue
-                End If
+                Using frmTextValues As New frmTextValues("Text Style")
+                    frmTextValues.TextValue = Me.lbTextStyles.Items(Me.lbTextStyles.SelectedIndices(0))
+                    If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        Me.lbTextStyles.Items(Me.lbTextStyles.SelectedIndices(0)) = frmTextValues.TextValue
+                    End If
+                End Using
             End If
         Catch ex As Exception
 
@@ -329,11 +337,12 @@ Public Class TextDimensionsOptions
 
         Try
             If Me.lbTextFonts.SelectedIndices.Count > 0 Then
-                Dim frmTextValues As New frmTextValues("Text Font")
-                frmTextValues.TextValue = Me.lbTextFonts.Items(Me.lbTextFonts.SelectedIndices(0))
-                If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    Me.lbTextFonts.Items(Me.lbTextFonts.SelectedIndices(0)) = frmTextValues.TextValue
-                End If
+                Using frmTextValues As New frmTextValues("Text Font")
+                    frmTextValues.TextValue = Me.lbTextFonts.Items(Me.lbTextFonts.SelectedIndices(0))
+                    If frmTextValues.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                        Me.lbTextFonts.Items(Me.lbTextFonts.SelectedIndices(0)) = frmTextValues.TextValue
+                    End If
+                End Using
             End If
         Catch ex As Exception
 
@@ -493,10 +502,8 @@ Public Class TextDimensionsOptions
                     retval = True
                     Exit For
                 End If
-                ' Parsing uses the current culture. If an entry cannot be parsed, the Catch ends
-                ' the loop, so entries after it are never checked and the result stays False
-                ' unless an earlier entry matched.
-                findValue = Convert.ToDouble(TH)
+                ' Parsing uses the current culture. An entry that cannot be parsed is skipped.
+                If Not Double.TryParse(TH, findValue) Then Continue For
 
                 ' Only the drawing's height is rounded, and the list entry is compared as stored.
                 ' For example, 2.54 rounds to 2.5 and matches "2.5". An entry with more than one
@@ -533,9 +540,9 @@ Public Class TextDimensionsOptions
                     retval = True
                     Exit For
                 End If
-                heightval = Convert.ToDouble(TH.Trim)
+                If Not Double.TryParse(TH.Trim, heightval) Then Continue For
                 ' The scale is parsed inside the loop. A non-numeric scale throws on the first
-                ' entry that is not "*", so only a "*" met before that point can return True.
+                ' numeric entry, so only a "*" met before that point can return True.
                 scaleval = Convert.ToDouble(scalecomp.Trim)
                 findValue = scaleval * heightval
                 ' The drawing's height is rounded to one decimal and compared exactly with scale
@@ -556,10 +563,11 @@ Public Class TextDimensionsOptions
         Dim TW As String
         Dim retval As Boolean
         Dim TWnum As Double
+        Dim TWentry As Double
 
         retval = False
         ' TextWidth is parsed outside any Try, so a non-numeric width throws to the caller. A
-        ' non-numeric list entry also throws at the comparison below.
+        ' non-numeric list entry is skipped.
         TWnum = Convert.ToDouble(TextWidth)
 
         For Each TW In Me.lbTextWidths.Items
@@ -568,7 +576,7 @@ Public Class TextDimensionsOptions
                 retval = True
                 Exit For
             End If
-            If Convert.ToDouble(TW) = TWnum Then
+            If Double.TryParse(TW, TWentry) AndAlso TWentry = TWnum Then
                 retval = True
                 Exit For
             End If
@@ -651,10 +659,11 @@ Public Class TextDimensionsOptions
 
         If OpenFileDialog1.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
-
+            Dim lists() As ListBox = {lbTextHeights, lbTextWidths, lbTextStyles, lbTextFonts}
+            Dim before()() As Object = lists.Select(Function(list) list.Items.Cast(Of Object).ToArray()).ToArray()
             Try
                 ' All four lists are cleared before the file is read. If the read fails, the lists
-                ' stay empty or hold only the rows read so far, and nothing is restored.
+                ' are put back as they were and the user is told.
                 Me.lbTextHeights.Items.Clear()
                 Me.lbTextWidths.Items.Clear()
                 Me.lbTextStyles.Items.Clear()
@@ -675,8 +684,8 @@ Public Class TextDimensionsOptions
                     Do Until sr.EndOfStream
                         words = sr.ReadLine().Split(","c)
                         ' Loops over the header's column count. A data row with fewer fields
-                        ' throws an index error, which stops the import at that row. Splitting is
-                        ' on every comma, so a quoted value that contains a comma is split in two.
+                        ' throws an index error, which fails the import. Splitting is on every
+                        ' comma, so a quoted value that contains a comma is split in two.
                         For icnt = 0 To vals.Count() - 1
                             sValue = Replace(words(icnt), """", "")
                             Select Case vals(icnt)
@@ -714,7 +723,11 @@ Public Class TextDimensionsOptions
                     Loop
                 End Using
             Catch ex As Exception
-
+                For i As Integer = 0 To lists.Length - 1
+                    lists(i).Items.Clear()
+                    lists(i).Items.AddRange(before(i))
+                Next
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
         End If
 

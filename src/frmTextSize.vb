@@ -29,9 +29,10 @@ Public Class frmTextSize
     Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
         Try
             mTextValue = txtTextValue.Text
-            ' "*" skips both checks. The numeric test runs first, so the conversion below only
-            ' gets numeric text.
-            If mTextValue <> "*" And IsNumeric(mTextValue) = False Then
+            Dim size As Double
+            ' "*" skips both checks. The number test reads the text as the conversion below does,
+            ' so the conversion only gets text that it can read.
+            If mTextValue <> "*" And Double.TryParse(mTextValue, size) = False Then
                 MessageBox.Show(mFormName & " must be a positive value please update.")
                 Exit Sub
             End If

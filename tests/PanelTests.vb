@@ -278,7 +278,21 @@ Public Class PanelTests
             Click(panel, "btnTHNew")
             Click(panel, "btnTSNew")
         End Using
+        ' Text that reads as a number elsewhere but not to the check, such as "&H10", is refused;
+        ' the dialog is let go once it closes.
+        Dim dialog As Form = Nothing
+        Dim answers As New Answers(Sub(f)
+                                       dialog = f
+                                       Fill("txtTextValue", "&H10", "btnOK")(f)
+                                       Fill("txtTextValue", "0.8", "btnOK")(f)
+                                   End Sub, Acknowledge)
+        Using answers
+            Click(panel, "btnTWNew")
+        End Using
+        Assert.Equal(0, answers.Left)
+        Assert.True(dialog.IsDisposed)
         Dim options = Saved(panel)
+        Assert.Equal({"0.8"}, Rows(options, "TextWidth", ""))
         Assert.Equal({"2.5", "3.5"}, Rows(options, "TextHeight", ""))
         Assert.Equal({"ROMANS"}, Rows(options, "TextStyle", ""))
         Assert.Equal({"arial"}, Rows(options, "TextFont", ""))
@@ -289,6 +303,10 @@ Public Class PanelTests
         Dim panel = PanelOf(New CheckTextDimensions, <CADCheckerOptions/>)
         Using New Answers(ChooseFile(TempFile("""KEY"",""VALUE""", """TextHeight"",""2.5""", """TEXTWIDTH"",""0.8""",
                                               """TextStyle"",""ROMANS""", """TextFont"",""""", """Other"",""x""")))
+            Click(panel, "btnImport")
+        End Using
+        ' An empty file leaves the lists as they were, and says so.
+        Using New Answers(ChooseFile(TempFile()), Acknowledge)
             Click(panel, "btnImport")
         End Using
         Dim options = Saved(panel)

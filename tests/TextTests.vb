@@ -7,8 +7,9 @@ Public Class TextTests
         <CADCheckerOptions>
             <Options module="Title Block"><Names><Name>TB_A1</Name></Names></Options>
             <Options module="Text">
-                <TextHeights><TextHeight>2.5</TextHeight><TextHeight>3.5</TextHeight></TextHeights>
-                <TextWidths><TextWidth>1</TextWidth><TextWidth>0.8</TextWidth></TextWidths>
+                <!-- An entry that is no number is skipped, by the check and by the height solver. -->
+                <TextHeights><TextHeight>(none)</TextHeight><TextHeight>2.5</TextHeight><TextHeight>3.5</TextHeight></TextHeights>
+                <TextWidths><TextWidth>1</TextWidth><TextWidth>0.8</TextWidth><TextWidth>w</TextWidth></TextWidths>
                 <TextStyles><TextStyle>ROMANS</TextStyle><TextStyle>MISSING</TextStyle></TextStyles>
                 <TextFonts><TextFont>arial</TextFont></TextFonts>
             </Options>
@@ -55,16 +56,46 @@ Public Class TextTests
     <Fact>
     Public Sub ModelHeightsAreScaledOnlyWhenTheLayoutHasATitleBlock()
         Drawing()
-        Dim errors = RunCheck(Loaded(Of CheckTextDimensions)(Standards), "Layout2")
-        Assert.Equal({"Invalid text height - 125", "Invalid text height - 350", "Invalid text height - 100"},
-                     Definitions(errors).Where(Function(d) d.Contains("height")).Take(3))
+        Dim checker = Loaded(Of CheckTextDimensions)(Standards)
+        Dim unscaled = {"Invalid text height - 125", "Invalid text height - 350", "Invalid text height - 100"}
+        Assert.Equal(unscaled, Definitions(RunCheck(checker, "Layout2")).Where(Function(d) d.Contains("height")).Take(3))
+        ' Standards loaded again replace the title block names, so TB_A1 no longer counts.
+        Dim other = New XElement(Standards)
+        other.<Options>.<Names>.<Name>.Single().Value = "TB_B1"
+        Loaded(checker, other)
+        Assert.Equal(unscaled, Definitions(RunCheck(checker, "Layout1")).Where(Function(d) d.Contains("height")).Take(3))
     End Sub
 
     <Fact>
-    Public Sub TheMaximumEndsTheWholeScan()
+    Public Sub TheMaximumAndCancelEndTheWholeScan()
         Drawing()
-        Dim errors = RunCheck(Loaded(Of CheckTextDimensions)(Standards), "Layout1", maximum:=1)
-        Assert.Equal({"Invalid text style - OTHER"}, Definitions(errors))
+        Dim checker = Loaded(Of CheckTextDimensions)(Standards)
+        Assert.Equal({"Invalid text style - OTHER"}, Definitions(RunCheck(checker, "Layout1", maximum:=1)))
+        Assert.Empty(RunCheck(checker, "Layout1", cancel:=True))
+        Assert.Equal(CheckResult.Cancelled, LastResult)
+    End Sub
+
+    <Fact>
+    Public Sub MTextWidthsAreReadAndWrittenWithAPointInAnyCulture()
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            OpenDrawing(<Drawing name="C:\P\1234\A-101.dwg"><Layout name="Model"><MText>{\W0.8;x \W0.7;y}</MText></Layout></Drawing>)
+            Dim checker = Loaded(Of CheckTextDimensions)(
+                <CADCheckerOptions><Options module="Text">
+                                       <TextHeights><TextHeight>*</TextHeight></TextHeights>
+                                       <TextWidths><TextWidth>0,8</TextWidth></TextWidths>
+                                       <TextStyles><TextStyle>*</TextStyle></TextStyles>
+                                   </Options></CADCheckerOptions>)
+            Dim errors = RunCheck(checker, "Layout1")
+            Assert.Equal({"Invalid text width - 0,7000"}, Definitions(errors))
+            Using New Answers(Pick("0,8"))
+                checker.Solve(errors(0), "Change Text Width")
+            End Using
+            Assert.Equal("{\W0.8;x \W0.8;y}", CType(EntitiesOf("Model")(0), MText).Contents)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     Private Function Pick(value As String) As Action(Of Form)
