@@ -494,23 +494,24 @@ Public Class CheckTitleBlock
                 Try
                     Dim vp As Viewport
                     vp = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
-                    Dim frm As New frmChangeViewportSize(checkError.User1)
-                    If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
-                        vp.UpgradeOpen()
-                        ' The view height is set to the paper height times the chosen
-                        ' denominator. For example, a height of 200 at 1:50 gives 10000.
-                        vp.ViewHeight = vp.Height * frm.NewScale
-                        ' The fix also turns the viewport on, even if it was off before.
-                        vp.On = True
-                        vp.UpdateDisplay()
-                        tr.Commit()
-                        checkError.Description = "Viewport scale has  been changed to 1:" & frm.NewScale.ToString & "."
-                        checkError.Solved = SolvedState.IsSolved
-                    Else
-                        ' Cancelling the dialog discards the transaction, so the viewport
-                        ' keeps its scale.
-                        tr.Abort()
-                    End If
+                    Using frm As New frmChangeViewportSize(checkError.User1)
+                        If frm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
+                            vp.UpgradeOpen()
+                            ' The view height is set to the paper height times the chosen
+                            ' denominator. For example, a height of 200 at 1:50 gives 10000.
+                            vp.ViewHeight = vp.Height * frm.NewScale
+                            ' The fix also turns the viewport on, even if it was off before.
+                            vp.On = True
+                            vp.UpdateDisplay()
+                            tr.Commit()
+                            checkError.Description = "Viewport scale has  been changed to 1:" & frm.NewScale.ToString & "."
+                            checkError.Solved = SolvedState.IsSolved
+                        Else
+                            ' Cancelling the dialog discards the transaction, so the viewport
+                            ' keeps its scale.
+                            tr.Abort()
+                        End If
+                    End Using
 
                 Catch ex As System.Exception
                     checkError.Solved = SolvedState.CouldNotSolve

@@ -6,8 +6,8 @@ Public Class TitleBlockOptions
     Implements IOptions
 
     ''' <summary>
-    ''' The keys are the tag attributes. Add throws on a repeated tag, and the catch in LoadOptions
-    ''' then skips the remaining entries.
+    ''' The keys are the tag attributes. A repeated tag keeps its last value, and an entry without
+    ''' a tag is skipped.
     ''' </summary>
     Private reportAttribs As New Dictionary(Of String, String)
 
@@ -66,7 +66,7 @@ Public Class TitleBlockOptions
             For Each reportAttrib In Doc.Elements("CADCheckerOptions").Elements("TitleBlockValues").Elements("TitleBlockValue")
                 ' Doc.Elements only sees the root element, so the root must be named
                 ' CADCheckerOptions.
-                reportAttribs.Add(reportAttrib.@tag, reportAttrib.@value)
+                If reportAttrib.@tag IsNot Nothing Then reportAttribs(reportAttrib.@tag) = reportAttrib.@value
             Next
 
             ' The lists stay enabled so entries can still be selected and viewed while the buttons
@@ -319,13 +319,13 @@ Public Class TitleBlockOptions
 
     End Function
     ''' <summary>
-    ''' The keys are lower-cased, so two attributes differing only in case make Add throw.
+    ''' The keys are lower-cased, so two attributes differing only in case give one key.
     ''' </summary>
     Friend Function Attributes() As Dictionary(Of String, String)
         ' Return a list attributes for which we require a value - we initialise all values to ""
         Dim attributeList As New Dictionary(Of String, String)
         For Each key In (From item In Me.lstAttributes.Items.Cast(Of Object)() Select CType(item, ListViewItem).Text.ToLowerInvariant)
-            attributeList.Add(key, "")
+            attributeList(key) = ""
         Next
         Return attributeList
     End Function
@@ -391,6 +391,7 @@ Public Class TitleBlockOptions
 
         Me.OpenFileDialog1.FileName = "TitleBlock.txt"
         If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
+            Dim before() As ListViewItem = lstNames.Items.Cast(Of ListViewItem).ToArray()
             Try
                 ' Clear the list of title block names
                 lstNames.Items.Clear()
@@ -418,7 +419,7 @@ Public Class TitleBlockOptions
                     Do While Not reader.EndOfStream
 
                         ' A row with fewer fields than the header throws. The catch below then
-                        ' stops the import, leaving the names read so far.
+                        ' puts back the names from before the import.
                         fields = reader.ReadLine().Split(",")
                         tag = ""
                         For j = 0 To RowCount
@@ -437,7 +438,9 @@ Public Class TitleBlockOptions
                     Loop
                 End Using
             Catch ex As Exception
-
+                lstNames.Items.Clear()
+                lstNames.Items.AddRange(before)
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
         End If
     End Sub
@@ -463,6 +466,7 @@ Public Class TitleBlockOptions
 
         Me.OpenFileDialog1.FileName = "TitleBlock.txt"
         If OpenFileDialog1.ShowDialog(Me) = DialogResult.OK Then
+            Dim before() As ListViewItem = lstAttributes.Items.Cast(Of ListViewItem).ToArray()
             Try
                 ' Clear the list of attributes
                 lstAttributes.Items.Clear()
@@ -497,7 +501,9 @@ Public Class TitleBlockOptions
                                 Case "KEY"
                                     If value.ToUpper = "*BLOCKNAME" Then
                                         ' Continue For moves on to the next column of the same
-                                        ' row, not to the next row.
+                                        ' row, not to the next row, so the row's other columns
+                                        ' must not land on the attribute of the row before.
+                                        attribute = Nothing
                                         Continue For
                                     Else
                                         attribute = lstAttributes.Items.Add(tag)
@@ -513,8 +519,8 @@ Public Class TitleBlockOptions
                                 Case "REQUIRED"
                                     If attribute IsNot Nothing Then
                                         ' CInt throws on text that is not a number, and the catch
-                                        ' below then ends the import with only the rows read so
-                                        ' far. Only 1 means required; any other number gives
+                                        ' below then puts back the attributes from before the
+                                        ' import. Only 1 means required; any other number gives
                                         ' False.
                                         If CInt(value) = 1 Then
                                             attribute.SubItems.Add(True)
@@ -531,7 +537,9 @@ Public Class TitleBlockOptions
                     Loop
                 End Using
             Catch ex As Exception
-
+                lstAttributes.Items.Clear()
+                lstAttributes.Items.AddRange(before)
+                MessageBox.Show("The file could not be imported, please check its header and rows.")
             End Try
         End If
     End Sub

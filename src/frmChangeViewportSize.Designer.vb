@@ -57,6 +57,7 @@ Partial Class frmChangeViewportSize
         '
         'cmbScales
         '
+        Me.cmbScales.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbScales.FormattingEnabled = True
         Me.cmbScales.Location = New System.Drawing.Point(127, 23)
         Me.cmbScales.Name = "cmbScales"

@@ -20,7 +20,8 @@ Public Class frmChangeViewportSize
 
             cmbScales.Items.Clear()
             For Each item In strSplit
-                cmbScales.Items.Add(item)
+                ' Two separators in a row, or one at the end, leave an empty piece, which is no scale.
+                If item.Trim <> "" Then cmbScales.Items.Add(item)
             Next
 
             If cmbScales.Items.Count > 0 Then
@@ -48,7 +49,7 @@ Public Class frmChangeViewportSize
 
     ReadOnly Property NewScale As Double
         Get
-            ' Only a list item is read, so text typed into the box is ignored.
+            ' The box takes no typed text, so a list item is always read.
             Dim Scale As String = cmbScales.Items.Item(cmbScales.SelectedIndex)
 
             If Scale.Contains(":") Then

@@ -101,7 +101,13 @@ Public Class PanelTests
                                 <Names><Name layoutname="Sheet A">TB_A1</Name></Names>
                                 <Attributes><Attribute description="Drawing number" required="Yes" matchName="Yes">DWGNO</Attribute></Attributes>
                             </Options>
-                            <TitleBlockValues><TitleBlockValue tag="Drawing Number" value="DWGNO"/></TitleBlockValues>
+                            <!-- A repeated tag keeps one value, and one without a tag is passed over. -->
+                            <TitleBlockValues>
+                                <TitleBlockValue tag="Drawing Number" value="DWGNO"/>
+                                <TitleBlockValue tag="Drawing Number" value="DWGNO"/>
+                                <TitleBlockValue value="TITLE"/>
+                                <TitleBlockValue tag="Drawn By" value="DRAWN"/>
+                            </TitleBlockValues>
                         </CADCheckerOptions>
         Dim panel = PanelOf(New CheckTitleBlock, standards)
         Using New Answers(Fill("btnOK"), Acknowledge, Fill("txtName", "TB_A3", "btnOK"))
@@ -119,15 +125,22 @@ Public Class PanelTests
         Dim options = Saved(panel)
         Assert.Equal({"TB_A1|Sheet A", "TB_A2|"}, Rows(options, "Name", "", "layoutname"))
         Assert.Equal({"DWGNO|Drawing number|Yes|Yes", "TITLE|Title|No|No"}, Rows(options, "Attribute", "", "description", "required", "matchName"))
-        Assert.Equal({"Drawing Number|DWGNO"}, Rows(CType(panel, IOptions).SaveAdditionalOptions(), "TitleBlockValue", "tag", "value"))
+        Assert.Equal({"Drawing Number|DWGNO", "Drawn By|DRAWN"}, Rows(CType(panel, IOptions).SaveAdditionalOptions(), "TitleBlockValue", "tag", "value"))
     End Sub
 
     <Fact>
     Public Sub TitleBlockImportsReadNamesAndAttributesByTheirHeaders()
         Dim panel = PanelOf(New CheckTitleBlock, <CADCheckerOptions/>)
-        Dim file = TempFile("""ATTNAME"",""KEY"",""DESCRIPTION"",""REQUIRED""", """TB_A9"",""*BLOCKNAME"",""Block"",""0""",
-                            """DWGNO"",""FILENAME"",""Drawing number"",""1""", """DRAWN"",""DRAWNBY"",""Drawn by"",""0""")
+        ' The block name row, with no REQUIRED, comes between two attribute rows.
+        Dim file = TempFile("""ATTNAME"",""KEY"",""DESCRIPTION"",""REQUIRED""", """DWGNO"",""FILENAME"",""Drawing number"",""1""",
+                            """TB_A9"",""*BLOCKNAME"",""Block"",""""", """DRAWN"",""DRAWNBY"",""Drawn by"",""0""")
         Using New Answers(ChooseFile(file), ChooseFile(file))
+            Click(panel, "btnImport")
+            Click(panel, "btnAttribImport")
+        End Using
+        ' A file with a short row leaves both lists as they were, and says so.
+        Dim bad = TempFile("""ATTNAME"",""KEY"",""DESCRIPTION"",""REQUIRED""", """TITLE"",""TITLE""")
+        Using New Answers(ChooseFile(bad), Acknowledge, ChooseFile(bad), Acknowledge)
             Click(panel, "btnImport")
             Click(panel, "btnAttribImport")
         End Using

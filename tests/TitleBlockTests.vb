@@ -11,6 +11,8 @@ Public Class TitleBlockTests
                     <Attribute description="Drawing number" required="Yes" matchName="Yes">DWGNO</Attribute>
                     <Attribute description="Title" required="Yes" matchName="No">TITLE</Attribute>
                     <Attribute description="Drawn by" required="No" matchName="No">DRAWN</Attribute>
+                    <!-- The same attribute again in another case is one attribute to the check. -->
+                    <Attribute description="Title again" required="No" matchName="No">Title</Attribute>
                 </Attributes>
             </Options>
             <TitleBlockValues>
@@ -97,7 +99,8 @@ Public Class TitleBlockTests
 
     <Fact>
     Public Sub SolversSetTheAttributesTheViewportScaleAndTheLayoutName()
-        Dim db = Drawing(sheet:="Sheet B")
+        ' Two spaces in the SCALE text make no empty scale in the dialog.
+        Dim db = Drawing(scale:="1:50  1:100", sheet:="Sheet B")
         Dim checker = Loaded(Of CheckTitleBlock)(Standards)
         Dim errors = RunCheck(checker, "Layout1")
         Dim rename = errors(0)
@@ -110,12 +113,15 @@ Public Class TitleBlockTests
                           End Sub)
             checker.Solve(errors(1), "Set Attribute Value")
         End Using
+        Dim dialog As Form = Nothing
         Using New Answers(Sub(f)
+                              dialog = f
                               Find(Of ComboBox)(f, "cmbScales").SelectedIndex = 1
                               Click(f, "btnChange")
                           End Sub)
             checker.Solve(errors(2), "Change Viewport Size")
         End Using
+        Assert.True(dialog.IsDisposed)
 
         Assert.All(errors.Take(3), Sub(e) Assert.Equal(SolvedState.Solved, e.Solved))
         Assert.Equal("A-101", Attribute("DWGNO").TextString)
