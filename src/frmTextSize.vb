@@ -30,15 +30,15 @@ Public Class frmTextSize
         Try
             mTextValue = txtTextValue.Text
             Dim size As Double
-            ' "*" skips both checks. The number test reads the text as the conversion below does,
-            ' so the conversion only gets text that it can read.
+            ' "*" skips both checks. The number test reads the text as the check reads it later,
+            ' and keeps the value for the test below.
             If mTextValue <> "*" And Double.TryParse(mTextValue, size) = False Then
                 MessageBox.Show(mFormName & " must be a positive value please update.")
                 Exit Sub
             End If
 
             If mTextValue <> "*" Then
-                If Convert.ToDouble(mTextValue) <= 0 Then
+                If size <= 0 Then
                     MessageBox.Show(mFormName & " must be a positive value please update.")
                     Exit Sub
                 End If
