@@ -278,7 +278,7 @@ Public Class EntitiesOptions
                         ' A data line with fewer fields than the header throws and fails the
                         ' import. A plain comma split means quoted commas are not kept together.
                         For i As Integer = 0 To record.Count - 1
-                            sOut = Replace(s(i), """", "")
+                            sOut = s(i).Replace("""", "")
                             SingleRecord = record(i).ToUpper
                             Select Case SingleRecord
                                 Case "ETYPE"

@@ -687,7 +687,7 @@ Public Class TextDimensionsOptions
                         ' throws an index error, which fails the import. Splitting is on every
                         ' comma, so a quoted value that contains a comma is split in two.
                         For icnt = 0 To vals.Count() - 1
-                            sValue = Replace(words(icnt), """", "")
+                            sValue = words(icnt).Replace("""", "")
                             Select Case vals(icnt)
                                 ' sKey carries over between columns and rows. The KEY column must
                                 ' come before VALUE in the header, or each value is filed under

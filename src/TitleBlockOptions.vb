@@ -423,7 +423,7 @@ Public Class TitleBlockOptions
                         fields = reader.ReadLine().Split(",")
                         tag = ""
                         For j = 0 To RowCount
-                            value = Replace(fields(j), """", "")
+                            value = fields(j).Replace("""", "")
                             attribName = headers(j)
                             Select Case attribName
                                 Case "ATTNAME"
@@ -493,7 +493,7 @@ Public Class TitleBlockOptions
                         ' before.
                         tblockname = False
                         For j = 0 To RowCount
-                            value = Replace(fields(j), """", "")
+                            value = fields(j).Replace("""", "")
                             attribName = headers(j)
                             Select Case attribName
                                 Case "ATTNAME"

@@ -131,9 +131,9 @@ Public Class PanelTests
     <Fact>
     Public Sub TitleBlockImportsReadNamesAndAttributesByTheirHeaders()
         Dim panel = PanelOf(New CheckTitleBlock, <CADCheckerOptions/>)
-        ' The block name row, with no REQUIRED, comes between two attribute rows.
+        ' The block name row, with no REQUIRED, comes between two attribute rows; a plain row has an empty KEY.
         Dim file = TempFile("""ATTNAME"",""KEY"",""DESCRIPTION"",""REQUIRED""", """DWGNO"",""FILENAME"",""Drawing number"",""1""",
-                            """TB_A9"",""*BLOCKNAME"",""Block"",""""", """DRAWN"",""DRAWNBY"",""Drawn by"",""0""")
+                            """TB_A9"",""*BLOCKNAME"",""Block"",""""", "PROJNO,,Project number,1", """DRAWN"",""DRAWNBY"",""Drawn by"",""0""")
         Using New Answers(ChooseFile(file), ChooseFile(file))
             Click(panel, "btnImport")
             Click(panel, "btnAttribImport")
@@ -146,7 +146,7 @@ Public Class PanelTests
         End Using
         Dim options = Saved(panel)
         Assert.Equal({"TB_A9"}, Rows(options, "Name", ""))
-        Assert.Equal({"DWGNO|Drawing number|True|True", "DRAWN|Drawn by|False|False"}, Rows(options, "Attribute", "", "description", "required", "matchName"))
+        Assert.Equal({"DWGNO|Drawing number|True|True", "PROJNO|Project number|True|False", "DRAWN|Drawn by|False|False"}, Rows(options, "Attribute", "", "description", "required", "matchName"))
     End Sub
 
     <Fact>
@@ -264,7 +264,7 @@ Public Class PanelTests
                                                    <EntityValue acentity="AcDbLine" code="LINE" user="LINE" type="Line" VisibleName="Line"/>
                                                    <EntityValue acentity="AcDbText" code="TEXT" user="TEXT" type="Text" VisibleName="Text"/>
                                                </EntityValues></CADCheckerOptions>)
-        Using New Answers(ChooseFile(TempFile("""LAYERNAME"",""ETYPE""", """X"",""LINE""", """A-WALL*"",""LINE""", """A-TEXT*"",""TEXT""", """A-*"",""LINE""")))
+        Using New Answers(ChooseFile(TempFile("""LAYERNAME"",""ETYPE""", """X"",""LINE""", """A-WALL*"",""LINE""", """A-TEXT*"",""TEXT""", """A-*"",""LINE""", "A-Y,", "A-Z,TEXT")))
             Click(panel, "btnImport")
         End Using
         Find(Of ListView)(panel, "lvEntityOnLayers").Items(3).Selected = True
@@ -275,8 +275,8 @@ Public Class PanelTests
         Using New Answers(ChooseFile(TempFile("""ETYPE"",""LAYERNAME""", """LINE""")), Acknowledge)
             Click(panel, "btnImport")
         End Using
-        ' LAYERNAME comes first here, so each row takes the type of the row before it.
-        Assert.Equal({"|X", "LINE|A-WALL*", "LINE|A-TEXT*", "TEXT|A-T*"}, Rows(Saved(panel), "EntityData", "user", "layer"))
+        ' LAYERNAME comes first here, so each row takes the type of the row before it, an empty one too.
+        Assert.Equal({"|X", "LINE|A-WALL*", "LINE|A-TEXT*", "TEXT|A-T*", "LINE|A-Y", "|A-Z"}, Rows(Saved(panel), "EntityData", "user", "layer"))
     End Sub
 
     <Fact>
@@ -314,7 +314,7 @@ Public Class PanelTests
     <Fact>
     Public Sub TextImportFilesEachValueUnderItsKey()
         Dim panel = PanelOf(New CheckTextDimensions, <CADCheckerOptions/>)
-        Using New Answers(ChooseFile(TempFile("""KEY"",""VALUE""", """TextHeight"",""2.5""", """TEXTWIDTH"",""0.8""",
+        Using New Answers(ChooseFile(TempFile("""KEY"",""VALUE""", """TextHeight"",""2.5""", "TextHeight,", """TEXTWIDTH"",""0.8""",
                                               """TextStyle"",""ROMANS""", """TextFont"",""""", """Other"",""x""")))
             Click(panel, "btnImport")
         End Using
