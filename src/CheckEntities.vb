@@ -16,21 +16,21 @@ Public Class CheckEntities
 
     ''' <summary>
     ''' Scans model space and the chosen layout, adding each breach to coptions.CheckErrors; returns
-    ''' 0 only when the scan ends without cancel or maximum.
+    ''' Continue only when the scan ends without cancel or maximum.
     ''' </summary>
     Public Function Check(coptions As CheckOptions) As CheckResult Implements IChecker.Check
 
         Dim db As Database = HostApplicationServices.WorkingDatabase
-        Dim tVal As String = ""
+        Dim layoutName As String = ""
 
         Using tr As Transaction = db.TransactionManager.StartTransaction
-            Dim btCurSpace As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
-            For Each btrId As ObjectId In btCurSpace
+            Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
+            For Each btrId As ObjectId In bt
                 Dim btr As BlockTableRecord = tr.GetObject(btrId, OpenMode.ForRead)
                 If btr.IsLayout Then
-                    tVal = CType(tr.GetObject(btr.LayoutId, OpenMode.ForRead), Layout).LayoutName
+                    layoutName = CType(tr.GetObject(btr.LayoutId, OpenMode.ForRead), Layout).LayoutName
                     ' Model space is always scanned, a paper-space layout only when its name
-                    ' equals coptions.Layout. tVal holds the layout name attached to every error
+                    ' equals coptions.Layout. layoutName holds the layout name attached to every error
                     ' found.
                     If btr.Name.ToLowerInvariant = BlockTableRecord.ModelSpace.ToLowerInvariant OrElse
                        CType(tr.GetObject(btr.LayoutId, OpenMode.ForRead), Layout).LayoutName = coptions.Layout Then
@@ -46,15 +46,15 @@ Public Class CheckEntities
                                     ' XRef definitions are scanned only when CheckXRefs is set.
                                     If coptions.CheckXRefs OrElse Not bdef.IsDependent Then
                                         For Each boId As ObjectId In bdef
-                                            Dim res As CheckResult = CheckEntity(coptions, boId, tr, tVal, bdef.IsDependent)
-                                            ' Any result other than zero (cancel or maximum
+                                            Dim res As CheckResult = CheckEntity(coptions, boId, tr, layoutName, bdef.IsDependent)
+                                            ' Any result other than Continue (cancel or maximum
                                             ' reached) ends the whole scan at once.
-                                            If Not res = 0 Then
+                                            If Not res = CheckResult.Continue Then
                                                 tr.Dispose()
                                                 Return res
                                             End If
-                                            res = CheckEntityLayer(coptions, boId, tr, tVal, False)
-                                            If Not res = 0 Then
+                                            res = CheckEntityLayer(coptions, boId, tr, layoutName, False)
+                                            If Not res = CheckResult.Continue Then
                                                 tr.Dispose()
                                                 Return res
                                             End If
@@ -63,14 +63,14 @@ Public Class CheckEntities
                                 End If
 
                             Else
-                                Dim res As CheckResult = CheckEntity(coptions, obId, tr, tVal, False)
-                                If Not res = 0 Then
+                                Dim res As CheckResult = CheckEntity(coptions, obId, tr, layoutName, False)
+                                If Not res = CheckResult.Continue Then
                                     tr.Dispose()
                                     Return res
                                 End If
 
-                                res = CheckEntityLayer(coptions, obId, tr, tVal, False)
-                                If Not res = 0 Then
+                                res = CheckEntityLayer(coptions, obId, tr, layoutName, False)
+                                If Not res = CheckResult.Continue Then
                                     tr.Dispose()
                                     Return res
                                 End If
@@ -81,18 +81,18 @@ Public Class CheckEntities
             Next
             tr.Commit()
         End Using
-        Return 0
+        Return CheckResult.Continue
     End Function
 
 
     Private Function CheckEntity(coptions As CheckOptions, obj As ObjectId, trans As Transaction, layout As String, isxref As Boolean) As CheckResult
 
-        Using vert As Entity = trans.GetObject(obj, OpenMode.ForRead)
+        Using ent As Entity = trans.GetObject(obj, OpenMode.ForRead)
             With _Options
                 If .ColourByLayer Then
                     ' A ByBlock colour also counts as a breach.
-                    If Not vert.Color.IsByLayer Then
-                        Dim merr As New CheckError(Me, "Colour not ByLayer - " & vert.Color.ToString,
+                    If Not ent.Color.IsByLayer Then
+                        Dim merr As New CheckError(Me, "Colour not ByLayer - " & ent.Color.ToString,
                                                    "STDR_colour", "Colour not ByLayer", "The entity colour is not set to ""ByLayer""", layout)
                         merr.CanShow = True
                         merr.ObjectId = obj
@@ -115,7 +115,7 @@ Public Class CheckEntities
                 If .LineByLayer Then
                     ' Case-insensitive; only the literal "ByLayer" passes, so ByBlock counts as a
                     ' breach.
-                    If Not vert.Linetype.ToUpper = "BYLAYER" Then
+                    If Not ent.Linetype.ToUpper = "BYLAYER" Then
                         Dim merr As New CheckError(Me, "LineType not ByLayer",
                                                    "STDR_linetype", "LineType not ByLayer", "The entity line type is not set to ""ByLayer""", layout)
                         merr.CanShow = True
@@ -150,8 +150,8 @@ Public Class CheckEntities
         ' Any exception while reading the entity is swallowed: no error is recorded and the method
         ' falls through to the cancel test.
         Try
-            Using vert As Entity = trans.GetObject(obj, OpenMode.ForRead)
-                tLayer = vert.Layer
+            Using ent As Entity = trans.GetObject(obj, OpenMode.ForRead)
+                tLayer = ent.Layer
                 ' XRef layer names have the form "XREF|LAYER"; only the part after the first "|"
                 ' is matched, and the prefix is kept for the message.
                 If tLayer.Contains("|") Then
@@ -166,7 +166,7 @@ Public Class CheckEntities
                     CurLayer = tLayer
                 End If
 
-                tType = vert.GetType().ToString
+                tType = ent.GetType().ToString
 
 
                 ' Keeps only the last segment of the .NET type name, upper-cased, e.g.
@@ -226,12 +226,11 @@ Public Class CheckEntities
     End Function
 
     Public Function ErrorImages() As System.Collections.Generic.Dictionary(Of String, System.Drawing.Image) Implements IChecker.ErrorImages
-        Dim l As New Dictionary(Of String, System.Drawing.Image) From
+        Return New Dictionary(Of String, System.Drawing.Image) From
             {
                 {"STDR_entity", My.Resources.Entities},
                 {"STDR_colour", My.Resources.colour}
                 }
-        Return l
     End Function
 
     Public ReadOnly Property Image As System.Drawing.Image Implements IChecker.Image
@@ -286,12 +285,12 @@ Public Class CheckEntities
         Using doc As DocumentLock = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.LockDocument()
             Using tr = db.TransactionManager.StartTransaction
                 Try
-                    Dim verts As Entity = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
+                    Dim ent As Entity = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
                     ' Upgraded to write only here; on a locked layer this throws OnLockedLayer,
                     ' caught below.
-                    verts.UpgradeOpen()
+                    ent.UpgradeOpen()
                     ' ACI index 256 is the ByLayer colour.
-                    verts.Color = Autodesk.AutoCAD.Colors.Color.FromColorIndex(Autodesk.AutoCAD.Colors.ColorMethod.ByAci, 256)
+                    ent.Color = Autodesk.AutoCAD.Colors.Color.FromColorIndex(Autodesk.AutoCAD.Colors.ColorMethod.ByAci, 256)
 
                     tr.Commit()
                     checkError.Description = "Colour now set to ByLayer"
@@ -321,9 +320,9 @@ Public Class CheckEntities
         Using doc As DocumentLock = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.LockDocument()
             Using tr = db.TransactionManager.StartTransaction
                 Try
-                    Dim verts As Entity = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
-                    verts.UpgradeOpen()
-                    verts.Linetype = SymbolUtilityServices.LinetypeByLayerName
+                    Dim ent As Entity = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
+                    ent.UpgradeOpen()
+                    ent.Linetype = SymbolUtilityServices.LinetypeByLayerName
 
                     tr.Commit()
                     checkError.Description = "Linetype now set to ByLayer"
@@ -357,11 +356,11 @@ Public Class CheckEntities
 
             Using tr = db.TransactionManager.StartTransaction
                 Try
-                    Dim verts As Entity = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
+                    Dim ent As Entity = tr.GetObject(checkError.ObjectId, OpenMode.ForRead)
 
-                    tLayer = verts.Layer
+                    tLayer = ent.Layer
 
-                    tType = verts.GetType().ToString
+                    tType = ent.GetType().ToString
                     If tType.Contains(".") Then tType = tType.Substring(tType.LastIndexOf(".") + 1).ToUpper
                     If tType = "DBPOINT" Then tType = "POINT"
                     If tType = "DBTEXT" Then tType = "TEXT"
@@ -380,12 +379,12 @@ Public Class CheckEntities
                                 If frm.ShowDialog() = DialogResult.OK Then
 
                                     tNewLayer = frm.NewLayerName
-                                    verts.UpgradeOpen()
+                                    ent.UpgradeOpen()
                                     ' Throws KeyNotFound if the chosen name is not a layer in this
                                     ' drawing, and OnLockedLayer if the entity's layer is locked;
                                     ' without Commit the change is rolled back when the transaction is
                                     ' disposed.
-                                    verts.Layer = tNewLayer
+                                    ent.Layer = tNewLayer
                                     tr.Commit()
                                     checkError.Description = "Entity layer has been  updated."
                                     checkError.Solved = SolvedState.Solved

@@ -22,12 +22,12 @@ Public Class CheckLayers
         Dim lname As String = ""
         Dim workname As String = ""
         Dim XrefName As String = ""
-        Dim NoXref As String = ""
+        Dim AliasPart As String = ""
         Dim IsXref As Boolean
-        Dim OverLimit As Boolean
+        Dim IsInvalid As Boolean
         Dim workSection As String = ""
-        Dim World As Integer = 0
-        Dim CurResult As CheckResult = 0
+        Dim Position As Integer = 0
+        Dim CurResult As CheckResult = CheckResult.NoErrors
         Dim isNameOK As Boolean = True
         ' Fields are in order, and each one takes its Length characters from the start of the
         ' layer name.
@@ -59,28 +59,28 @@ Public Class CheckLayers
                     Dim namelength As Integer = _Options.TotalFieldlength()
 
                     If lname.Length > namelength Then
-                        NoXref = lname.Substring(namelength)
+                        AliasPart = lname.Substring(namelength)
                     Else
-                        NoXref = ""
+                        AliasPart = ""
                     End If
                     ' Names on the exception list get no field or alias checks.
                     If Not _Options.IsExceptionListName(lname) Then
-                        OverLimit = False
-                        World = 0
+                        IsInvalid = False
+                        Position = 0
                         For index As Integer = 0 To ValueList.Count - 1
                             ' A name that ends before a field does counts as invalid.
-                            If World + ValueList(index).Length > lname.Length Then
-                                OverLimit = True
+                            If Position + ValueList(index).Length > lname.Length Then
+                                IsInvalid = True
                                 Exit For
                             End If
-                            workSection = lname.Substring(World, ValueList(index).Length)
+                            workSection = lname.Substring(Position, ValueList(index).Length)
                             If Not _Options.IsSegmentValid(ValueList(index).Name, workSection) Then
-                                OverLimit = True
+                                IsInvalid = True
                                 Exit For
                             Else
-                                World = World + ValueList(index).Length
-                                If World > lname.Length Then
-                                    OverLimit = True
+                                Position = Position + ValueList(index).Length
+                                If Position > lname.Length Then
+                                    IsInvalid = True
                                     Exit For
                                 End If
                             End If
@@ -88,7 +88,7 @@ Public Class CheckLayers
 
                         ' Xref layers get no solvers. Other dependent layers also get no "Rename
                         ' Layer".
-                        If OverLimit Then
+                        If IsInvalid Then
                             If IsXref = True Then
                                 Dim sol As New List(Of String)
                                 CurResult = AddError("Invalid Name - """ + lname + """", "STDR_layer", "Invalid layer name", "The layer name """ + lname + " (" + XrefName + ")"" is not valid.", Layer, coptions, sol)
@@ -121,7 +121,7 @@ Public Class CheckLayers
                             ' validated checks it only when present, not-validated skips it, and
                             ' not-allowed forbids it.
                             If _Options.rbReqEnforce.Checked Then
-                                If NoXref.Length <= 0 Then
+                                If AliasPart.Length <= 0 Then
                                     Dim sol As New List(Of String)
                                     If LayerRecord.IsDependent = False Then
                                         sol.Add("Missing Alias")
@@ -134,7 +134,7 @@ Public Class CheckLayers
                                     End If
                                 End If
                             ElseIf _Options.rbReqValidated.Checked Then
-                                If NoXref.Length <= 0 Then
+                                If AliasPart.Length <= 0 Then
                                     Continue For
                                 End If
                             ElseIf _Options.rbReqNotValidated.Checked Then
@@ -142,7 +142,7 @@ Public Class CheckLayers
                             ElseIf _Options.rbReqNotAllowed.Checked Then
                                 ' Under not-allowed the alias validation below is never reached,
                                 ' because both branches go on to the next layer.
-                                If NoXref.Length > 0 Then
+                                If AliasPart.Length > 0 Then
                                     Dim sol As New List(Of String)
                                     If LayerRecord.IsDependent = False Then
                                         sol.Add("Remove Alias")
@@ -161,7 +161,7 @@ Public Class CheckLayers
 
                             ' Reached only under enforce, or under validated when an alias is
                             ' present.
-                            If _Options.IsAliasValid(NoXref) = False Then
+                            If _Options.IsAliasValid(AliasPart) = False Then
                                 Dim sol As New List(Of String)
                                 If LayerRecord.IsDependent = False Then
                                     sol.Add("Wrong Alias")
@@ -189,23 +189,20 @@ Public Class CheckLayers
     ''' not empty. Cancel is tested before the maximum.
     ''' </summary>
     Private Function AddError(ErrDefinition As String, ErrType As String, ErrTitle As String, ErrMessage As String, ID As ObjectId, coptions As CheckOptions, Solvers As List(Of String)) As CheckResult
-        Dim CurrentResult As CheckResult = CheckResult.Errors
-
-        Dim cheker As New CheckError(Me, ErrDefinition, ErrType, ErrTitle, ErrMessage, "")
-        cheker.ObjectId = ID
-        coptions.CheckErrors.Add(cheker)
+        Dim cerror As New CheckError(Me, ErrDefinition, ErrType, ErrTitle, ErrMessage, "")
+        cerror.ObjectId = ID
+        coptions.CheckErrors.Add(cerror)
 
         If Solvers.Count > 0 Then
-            cheker.Solvers = Solvers
+            cerror.Solvers = Solvers
         End If
-        CurrentResult = CheckResult.Errors
 
         If coptions.CancelCheck = True Then
             Return CheckResult.Cancel
         ElseIf coptions.MaximumAchieved Then
             Return CheckResult.MaximumErrors
         End If
-        Return CurrentResult
+        Return CheckResult.Errors
     End Function
 
     Public ReadOnly Property Options As UserControl Implements IChecker.Options
@@ -266,7 +263,7 @@ Public Class CheckLayers
     ''' gives for this layer.
     ''' </summary>
     Private Sub ChangeAlias(checkError As CheckError, ErrorName As String)
-        Dim titlen As Integer = _Options.TotalFieldlength
+        Dim totallength As Integer = _Options.TotalFieldlength
         Dim extension As String = ""
         Try
 
@@ -279,13 +276,12 @@ Public Class CheckLayers
 
                 Using Trans As Transaction = db.TransactionManager.StartTransaction
 
-                    Dim Lregistre As LayerTableRecord = Trans.GetObject(checkError.ObjectId, OpenMode.ForRead)
-                    LayName = Lregistre.Name
+                    Dim LayerRecord As LayerTableRecord = Trans.GetObject(checkError.ObjectId, OpenMode.ForRead)
+                    LayName = LayerRecord.Name
                     ' "Missing Alias" always takes this branch, even when the name is no longer
                     ' than the fields.
-                    If LayName.Length > titlen Or ErrorName = "Missing Alias" Then
-                        Dim NoXref As String = LayName.Substring(titlen)
-                        NewName = LayName.Substring(0, titlen)
+                    If LayName.Length > totallength Or ErrorName = "Missing Alias" Then
+                        NewName = LayName.Substring(0, totallength)
                         extension = _Options.GetAliasNameFromLayer(LayName)
                     Else
                         ' In this branch the extension stays empty, so the layer is just renamed
@@ -296,10 +292,10 @@ Public Class CheckLayers
 
 
                     ' The record is opened for read and upgraded only for the rename.
-                    Lregistre.UpgradeOpen()
-                    Lregistre.Name = NewName
+                    LayerRecord.UpgradeOpen()
+                    LayerRecord.Name = NewName
 
-                    Lregistre.DowngradeOpen()
+                    LayerRecord.DowngradeOpen()
 
                     ' The error is marked solved only after the commit. Any exception leaves it
                     ' Not_Solved with a message.
@@ -338,16 +334,15 @@ Public Class CheckLayers
                 Using Trans As Transaction = db.TransactionManager.StartTransaction
 
                     ' Removing the alias cuts the name back to the total field length.
-                    Dim Lregister As LayerTableRecord = Trans.GetObject(checkError.ObjectId, OpenMode.ForRead)
-                    LayName = Lregister.Name
+                    Dim LayerRecord As LayerTableRecord = Trans.GetObject(checkError.ObjectId, OpenMode.ForRead)
+                    LayName = LayerRecord.Name
                     If LayName.Length > totallength Then
-                        Dim NoXref As String = LayName.Substring(totallength)
                         NewName = LayName.Substring(0, totallength)
                     End If
 
-                    Lregister.UpgradeOpen()
-                    Lregister.Name = NewName
-                    Lregister.DowngradeOpen()
+                    LayerRecord.UpgradeOpen()
+                    LayerRecord.Name = NewName
+                    LayerRecord.DowngradeOpen()
 
                     Trans.Commit()
                     checkError.Solved = SolvedState.Solved
@@ -374,10 +369,8 @@ Public Class CheckLayers
     ''' to whatever the user enters.
     ''' </summary>
     Private Sub ChangeLayerName(checkError As CheckError)
-        Dim titlen As Integer = _Options.TotalFieldlength
-        Dim extension As String
+        Dim segment As String
 
-        Dim workIndex As Integer = 0
         Dim ValueList As List(Of LayerFieldDefs) = _Options.GetFieldTypes()
 
         Try
@@ -385,31 +378,30 @@ Public Class CheckLayers
             Dim db As Database = HostApplicationServices.WorkingDatabase
             Dim LayName As String = ""
             Dim NewName As String = ""
-            Dim workSection As String = ""
             Using Acad.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.LockDocument()
 
                 Using Trans As Transaction = db.TransactionManager.StartTransaction
 
-                    Dim Lregister As LayerTableRecord = Trans.GetObject(checkError.ObjectId, OpenMode.ForRead)
-                    LayName = Lregister.Name
+                    Dim LayerRecord As LayerTableRecord = Trans.GetObject(checkError.ObjectId, OpenMode.ForRead)
+                    LayName = LayerRecord.Name
                     Dim ErrorMessage As String = ""
-                    Dim World As Integer = 0
+                    Dim Position As Integer = 0
                     For index As Integer = 0 To ValueList.Count - 1
-                        If World + ValueList(index).Length > LayName.Length Then
+                        If Position + ValueList(index).Length > LayName.Length Then
                             ErrorMessage = "Invalid  layer  name : " & LayName
                             Exit For
                         End If
 
-                        extension = LayName.Substring(World, ValueList(index).Length)
+                        segment = LayName.Substring(Position, ValueList(index).Length)
                         ' The message is rebuilt on each field, so the dialog names at most the
                         ' first failing segment.
                         ErrorMessage = "The Following  segments are  invalid :- "
-                        If Not _Options.IsSegmentValid(ValueList(index).Name, extension) Then
-                            ErrorMessage = ErrorMessage & " [ " & extension & " ] "
+                        If Not _Options.IsSegmentValid(ValueList(index).Name, segment) Then
+                            ErrorMessage = ErrorMessage & " [ " & segment & " ] "
                             Exit For
                         Else
-                            World = World + ValueList(index).Length
-                            If World > LayName.Length Then
+                            Position = Position + ValueList(index).Length
+                            If Position > LayName.Length Then
                                 ErrorMessage = ErrorMessage & " The rest  of the layer name  is  missing," & ValueList.Count.ToString() & " sections are expected."
                                 Exit For
                             End If
@@ -422,9 +414,9 @@ Public Class CheckLayers
                     ' were. The transaction still commits with no change.
                     If lfrm.ShowDialog() = DialogResult.OK Then
                         NewName = lfrm.NewLayerName
-                        Lregister.UpgradeOpen()
-                        Lregister.Name = NewName
-                        Lregister.DowngradeOpen()
+                        LayerRecord.UpgradeOpen()
+                        LayerRecord.Name = NewName
+                        LayerRecord.DowngradeOpen()
                         checkError.Solved = SolvedState.Solved
                         checkError.Description = "Layer name has been updated"
                     End If
