@@ -18,7 +18,7 @@ Public Class CheckFoldersFile
     Private _Options As FoldersFileOptions
 
     Public Function Check(coptions As CheckOptions) As CheckResult Implements IChecker.Check
-        Dim CurrentStatus As CheckResult = 0
+        Dim CurrentStatus As CheckResult = CheckResult.NoErrors
 
         Dim dwgName As String = Acad.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Name
         Dim WorkName As String = dwgName
@@ -30,7 +30,7 @@ Public Class CheckFoldersFile
         ' Every backslash-separated part, including the drive and the file name, is a section, and
         ' section Index is compared with folder definition Index. For example,
         ' "C:\Jobs\123\plan.dwg" gives "C", "Jobs", "123", "plan.dwg".
-        Dim strings_list As List(Of String) = WorkName.Split("\"c).ToList()
+        Dim Sections As List(Of String) = WorkName.Split("\"c).ToList()
         Dim FileName As String = WorkName.Substring(WorkName.LastIndexOf("\") + 1)
 
         Dim nameList As List(Of NameDefs) = _Options.GetFolderElements
@@ -38,8 +38,8 @@ Public Class CheckFoldersFile
         Dim IsOK As Boolean = True
 
         ' Check folder Elements
-        For Index = 0 To strings_list.Count - 1
-            Dim Fsection As String = strings_list.Item(Index).Trim()
+        For Index = 0 To Sections.Count - 1
+            Dim Fsection As String = Sections.Item(Index).Trim()
             If Index < nameList.Count Then
                 If (nameList(Index).isOptional = False) Then
                     ' Like does VB pattern matching (?, *, #, [..]). Both sides are upper-cased so
@@ -85,9 +85,9 @@ Public Class CheckFoldersFile
         ' The folder error is recorded first, so a cancel or the error maximum stops the check
         ' before the file name is examined.
         If Not IsOK Then
-            Dim cheker As New CheckError(Me, "Invalid Folder Path", "STDR_FolderFile", "Invalid folder name", ErrorMessage, "")
-            cheker.ObjectId = ObjectId.Null
-            coptions.CheckErrors.Add(cheker)
+            Dim cerror As New CheckError(Me, "Invalid Folder Path", "STDR_FolderFile", "Invalid folder name", ErrorMessage, "")
+            cerror.ObjectId = ObjectId.Null
+            coptions.CheckErrors.Add(cerror)
             CurrentStatus = CheckResult.Errors
             If coptions.CancelCheck = True Then
                 Return CheckResult.Cancel
@@ -116,9 +116,9 @@ Public Class CheckFoldersFile
             ' cancel or the maximum. This error carries an empty message.
             If Not FileName.Contains(ExpectedSeperator) Then
                 isFilenameOK = False
-                Dim cheker As New CheckError(Me, "Seperator Required ", "STDR_FolderFile", "Seperator was required but was either  not found or the wrong type.", ErrorMessage.Trim(), "")
-                cheker.ObjectId = ObjectId.Null
-                coptions.CheckErrors.Add(cheker)
+                Dim cerror As New CheckError(Me, "Seperator Required ", "STDR_FolderFile", "Seperator was required but was either  not found or the wrong type.", ErrorMessage.Trim(), "")
+                cerror.ObjectId = ObjectId.Null
+                coptions.CheckErrors.Add(cerror)
                 CurrentStatus = CheckResult.Errors
                 Return CheckResult.Errors
             Else
@@ -172,9 +172,9 @@ Public Class CheckFoldersFile
 
 
         If Not isFilenameOK Then
-            Dim cheker As New CheckError(Me, "Invalid Filename ", "STDR_FolderFile", "Invalid Filename", ErrorMessage, "")
-            cheker.ObjectId = ObjectId.Null
-            coptions.CheckErrors.Add(cheker)
+            Dim cerror As New CheckError(Me, "Invalid Filename ", "STDR_FolderFile", "Invalid Filename", ErrorMessage, "")
+            cerror.ObjectId = ObjectId.Null
+            coptions.CheckErrors.Add(cerror)
             CurrentStatus = CheckResult.Errors
             If coptions.CancelCheck = True Then
                 Return CheckResult.Cancel
@@ -184,7 +184,7 @@ Public Class CheckFoldersFile
             End If
         End If
 
-        ' Zero when no error was recorded.
+        ' NoErrors when no error was recorded.
         Return CurrentStatus
 
 

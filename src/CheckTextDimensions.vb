@@ -24,29 +24,27 @@ Partial Public Class CheckTextDimensions
     Public Function Check(ByVal coptions As CheckOptions) As CheckResult Implements IChecker.Check
 
         Dim db As Database = HostApplicationServices.WorkingDatabase
-        Dim ListOfLayers As New List(Of String)
-        Dim ScaleArray As String
+        Dim ScaleText As String
         Dim Scale As String
-        Dim ScaleList As New Dictionary(Of ObjectId, String())
 
         ' An empty result means no accepted title block was found on coptions.Layout, or that the
         ' check was cancelled. Parts then stays Nothing and CheckEntity receives Nothing.
         Dim TitleBlockId As ObjectId = ObjectId.Null
         Scale = CheckTitleBlockExists(db, coptions, TitleBlockId)
         If coptions.CancelCheck Then Return CheckResult.Cancelled
-        ScaleArray = ""
+        ScaleText = ""
         Dim Parts() As String = Nothing
         If Scale <> "" Then
-            ScaleArray = GetScales(Scale, TitleBlockId, db, coptions)
+            ScaleText = GetScales(Scale, TitleBlockId, db, coptions)
 
             ' "1:50, 1:100" splits on the comma into "1:50" and " 1:100", keeping the leading
             ' space. "1:50 1:100" splits on the space into "1:50" and "1:100".
-            If ScaleArray <> "" Then
+            If ScaleText <> "" Then
                 'get number of scales from string - assumes a white space separation
-                If ScaleArray.Contains(",") Then
-                    Parts = ScaleArray.Split(",")
+                If ScaleText.Contains(",") Then
+                    Parts = ScaleText.Split(",")
                 Else
-                    Parts = ScaleArray.Split(" ")
+                    Parts = ScaleText.Split(" ")
                 End If
             End If
         End If
@@ -100,9 +98,9 @@ Partial Public Class CheckTextDimensions
     ''' </summary>
     Private Sub GetModifiedFonts(ByVal ent As Entity, ByVal TextType As String, ByRef FontList As List(Of String))
 
-        Dim tType As String = ""
-        Dim P1 As Integer = 0
-        Dim Lstart As Boolean = False
+        Dim contents As String = ""
+        Dim start As Integer = 0
+        Dim reading As Boolean = False
         Dim strPhrase As String = ""
 
         Try
@@ -111,25 +109,25 @@ Partial Public Class CheckTextDimensions
             'Format ex. {\C2;\Fromans|c0|p34;Hello}
 
             If TextType = "MTEXT" Then
-                tType = TryCast(ent, MText).Contents
+                contents = TryCast(ent, MText).Contents
                 ' Only contents starting with "{" are scanned. Empty contents make Substring
                 ' throw, and the Catch swallows it, leaving FontList as filled so far.
-                If tType.Substring(0, 1) = "{" Then
+                If contents.Substring(0, 1) = "{" Then
                     ' The loop stops at Length - 2 so the two-character Substring stays in range.
                     ' ToUpper makes "\f" match as well as "\F". For "{\C2;\Fromans|c0|p34;Hello}"
                     ' the text between "\F" and the next "|" is "romans".
-                    For checkerText As Integer = 0 To tType.Length - 2 Step 1
-                        If tType.Substring(checkerText, 2).ToUpper = "\F" Then
-                            P1 = checkerText + 2
-                            Lstart = True
+                    For position As Integer = 0 To contents.Length - 2 Step 1
+                        If contents.Substring(position, 2).ToUpper = "\F" Then
+                            start = position + 2
+                            reading = True
                         End If
-                        If Lstart = True Then
-                            If tType.Substring(checkerText, 1) = "|" Then
-                                strPhrase = tType.Substring(P1, checkerText - P1)
+                        If reading = True Then
+                            If contents.Substring(position, 1) = "|" Then
+                                strPhrase = contents.Substring(start, position - start)
                                 ' Fonts are appended to the caller's list, so repeats are kept and
                                 ' nothing is cleared.
                                 FontList.Add(strPhrase)
-                                Lstart = False
+                                reading = False
                             End If
                         End If
                     Next
@@ -139,7 +137,6 @@ Partial Public Class CheckTextDimensions
 
         Catch ex As System.Exception
             ' Errors are swallowed, and the caller keeps whatever was added before the failure.
-            Dim mess As String = ex.Message
         End Try
 
     End Sub
@@ -159,8 +156,6 @@ Partial Public Class CheckTextDimensions
             ' the style cannot be opened.
             Using transaction As Transaction = db.TransactionManager.StartTransaction
 
-                Dim lt As TextStyleTable = transaction.GetObject(db.TextStyleTableId, OpenMode.ForRead)
-
                 Dim ltr As TextStyleTableRecord = transaction.GetObject(TextItem.TextStyleId, OpenMode.ForRead)
                 If Not ltr Is Nothing Then
                     TStyleName = ltr.Name
@@ -170,7 +165,6 @@ Partial Public Class CheckTextDimensions
             End Using
 
         Catch ex As System.Exception
-            Dim mess As String = ex.Message
         End Try
 
         Return TStyleName
@@ -182,9 +176,9 @@ Partial Public Class CheckTextDimensions
     ''' </summary>
     Private Sub GetModifiedWidths(ByVal ent As Entity, ByVal TextType As String, ByRef WidthList As List(Of String))
 
-        Dim tType As String = ""
-        Dim P1 As Integer = 0
-        Dim Lstart As Boolean = False
+        Dim contents As String = ""
+        Dim start As Integer = 0
+        Dim reading As Boolean = False
         Dim strPhrase As String = ""
 
         Try
@@ -193,21 +187,21 @@ Partial Public Class CheckTextDimensions
             'Format ex. {\C2; \Fromans|c0|p34;Hello; \W0.80;Lorem ipsum dolor amet incididunt ut labore et({\Farial|c0|p34;dolore}) magna aliqua. \W0.50; Ut enim ad minim veniam, {\Farial|c0|p34;dolore} {\Farial|c0|p34;dolore} {\W1.0;maxime placeat, facere possimus, omnis voluptas  \W0.50; \C2; in reprehenderit in voluptate \C1;velit \C2;esse cillum \Farial|c0|p34;dolore \Farial|c0|p34;dolore}
 
             If TextType = "MTEXT" Then
-                tType = TryCast(ent, MText).Contents
-                If tType.Substring(0, 1) = "{" Then
+                contents = TryCast(ent, MText).Contents
+                If contents.Substring(0, 1) = "{" Then
                     ' For "\W0.80;" the text up to the next ";" is "0.80", stored as "0.8000".
                     ' "\W1.0;" and "\W1;" both give "1.0000", so they compare equal as strings.
                     ' The contents always write a point, whatever the culture.
-                    For checkerText As Integer = 0 To tType.Length - 2 Step 1
-                        If tType.Substring(checkerText, 2).ToUpper = "\W" Then
-                            P1 = checkerText + 2
-                            Lstart = True
+                    For position As Integer = 0 To contents.Length - 2 Step 1
+                        If contents.Substring(position, 2).ToUpper = "\W" Then
+                            start = position + 2
+                            reading = True
                         End If
-                        If Lstart = True Then
-                            If tType.Substring(checkerText, 1) = ";" Then
-                                strPhrase = tType.Substring(P1, checkerText - P1)
+                        If reading = True Then
+                            If contents.Substring(position, 1) = ";" Then
+                                strPhrase = contents.Substring(start, position - start)
                                 WidthList.Add(Convert.ToDouble(strPhrase, Globalization.CultureInfo.InvariantCulture).ToString("0.0000"))
-                                Lstart = False
+                                reading = False
                             End If
                         End If
                     Next
@@ -216,7 +210,6 @@ Partial Public Class CheckTextDimensions
             End If
 
         Catch ex As System.Exception
-            Dim mess As String = ex.Message
         End Try
 
     End Sub

@@ -39,7 +39,6 @@ Public Class CheckTitleBlock
     ''' Emits one Attrib element for each configured tag found on any title block on the layout.
     ''' </summary>
     Private Sub SetTitleBlockData(rep As XElement, coptions As CheckOptions)
-        Dim bl As New List(Of BlockReference)
         Dim db As Database = HostApplicationServices.WorkingDatabase
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
@@ -77,7 +76,7 @@ Public Class CheckTitleBlock
     End Sub
 
     Public Function Check(coptions As CheckOptions) As CheckResult Implements IChecker.Check
-        Dim result As CheckResult = 0
+        Dim result As CheckResult = CheckResult.NoErrors
 
         Dim db As Database = HostApplicationServices.WorkingDatabase
 
@@ -103,7 +102,7 @@ Public Class CheckTitleBlock
     Private Function CheckTitleBlockExists(db As Database, coptions As CheckOptions, ByRef BlockName As String, ByRef TitleBlockId As ObjectId) As CheckResult
 
 #Region "check titleblock exists"
-        Dim lbrs As New List(Of BlockReference)
+        Dim TitleBlocks As New List(Of BlockReference)
 
         Using tr As Transaction = db.TransactionManager.StartTransaction()
             Dim bt As BlockTable = tr.GetObject(db.BlockTableId, OpenMode.ForRead)
@@ -118,7 +117,7 @@ Public Class CheckTitleBlock
                             If objId.ObjectClass.Name = RXObject.GetClass(GetType(BlockReference)).Name Then
                                 Dim br As BlockReference = tr.GetObject(objId, OpenMode.ForRead)
                                 If _Options.ContainsName(br.Name) Then
-                                    lbrs.Add(br)
+                                    TitleBlocks.Add(br)
                                 End If
                             End If
                             ' Cancellation is polled per entity and per block record, so a
@@ -137,7 +136,7 @@ Public Class CheckTitleBlock
             Next
             ' Zero or several title blocks both stop the check. Attribute checks need exactly
             ' one.
-            If lbrs.Count = 0 Then
+            If TitleBlocks.Count = 0 Then
                 coptions.CheckErrors.Add(New CheckError(Me, "Title block not found", "STDR_TitleBlock", "Title block not found", "No title block was found on the """ & coptions.Layout & """ layout", coptions.Layout))
                 coptions.CheckErrors.Last.Layout = coptions.Layout
                 If coptions.MaximumAchieved Then
@@ -150,7 +149,7 @@ Public Class CheckTitleBlock
                 End If
                 Return CheckResult.HasErrors
             End If
-            If lbrs.Count > 1 Then
+            If TitleBlocks.Count > 1 Then
                 coptions.CheckErrors.Add(New CheckError(Me, "Multiple Title blocks", "STDR_TitleBlock", "Multiple title blocks", "Multiple title blocks were found on the """ & coptions.Layout & """ layout", coptions.Layout))
                 coptions.CheckErrors.Last.Layout = coptions.Layout
                 If coptions.MaximumAchieved Then
@@ -166,8 +165,8 @@ Public Class CheckTitleBlock
         End Using
         ' Reached only when exactly one title block was found. Later checks look the
         ' definition up by this name, and read the attributes of this reference.
-        BlockName = lbrs.Item(0).Name
-        TitleBlockId = lbrs.Item(0).ObjectId
+        BlockName = TitleBlocks.Item(0).Name
+        TitleBlockId = TitleBlocks.Item(0).ObjectId
         Return CheckResult.NoErrors
 #End Region
     End Function
@@ -270,7 +269,7 @@ Public Class CheckTitleBlock
         ' Only the viewports on coptions.Layout are checked. Errors raised here carry an empty
         ' Layout.
         Dim vpids As ObjectIdCollection = db.GetViewports(True)
-        Dim mHeight As Double
+        Dim vpHeight As Double
         Dim CurrentScale As Double
         Dim scalesize As Double
         Using tr = db.TransactionManager.StartTransaction
@@ -278,12 +277,12 @@ Public Class CheckTitleBlock
                 Dim vp As Viewport = tr.GetObject(vpid, OpenMode.ForRead)
                 If CType(tr.GetObject(CType(tr.GetObject(vp.BlockId, OpenMode.ForRead), BlockTableRecord).LayoutId, OpenMode.ForRead), Layout).LayoutName <> coptions.Layout Then Continue For
 
-                mHeight = vp.Height
+                vpHeight = vp.Height
                 ' The scale denominator is the viewport's eighth XData value divided by its
                 ' paper height. For example, a value of 5000 on a height of 100 gives 50, read
                 ' as 1:50. If the viewport has fewer XData values, this throws and ends the
                 ' check.
-                CurrentScale = CDbl(vp.XData.AsArray(7).Value) / mHeight
+                CurrentScale = CDbl(vp.XData.AsArray(7).Value) / vpHeight
 
                 ' A ratio of exactly 1 is never reported and is never checked against the
                 ' listed scales.
@@ -443,7 +442,6 @@ Public Class CheckTitleBlock
                     tr.Commit()
                     checkError.Description = "Layout name now set to """ & lo.LayoutName & """"
                     checkError.Solved = SolvedState.IsSolved
-                    lo = Nothing
                 Catch ex As System.Exception
                     checkError.Solved = SolvedState.CouldNotSolve
                     ' The transaction was not committed, so this reads the layout's unchanged
