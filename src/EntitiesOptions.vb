@@ -25,10 +25,9 @@ Public Class EntitiesOptions
 
     Public Sub LoadOptions(options As System.Xml.Linq.XElement, Doc As System.Xml.Linq.XDocument, CanEdit As Boolean) Implements CcMl.IOptions.LoadOptions
 
-        Dim xeleStuff As IEnumerable(Of XElement)
+        Dim entityValues As IEnumerable(Of XElement)
         Try
 
-            Dim s As String
             lvEntityOnLayers.Items.Clear()
             ' Both are cleared first, so a load replaces the previous state. Any exception ends
             ' the load silently and keeps whatever was read up to that point.
@@ -44,8 +43,8 @@ Public Class EntitiesOptions
 
             ' The catalogue comes from the document root, not from options. Its order defines the
             ' positions stored in row Tags.
-            xeleStuff = Doc.Root.Elements().Where(Function(xele) xele.Name = "EntityValues")
-            For Each xEleData As XElement In xeleStuff.Elements("EntityValue")
+            entityValues = Doc.Root.Elements().Where(Function(xele) xele.Name = "EntityValues")
+            For Each xEleData As XElement In entityValues.Elements("EntityValue")
                 Dim MyItem As New EntityData
                 MyItem.AcEntity = xEleData.@acentity
                 MyItem.Code = xEleData.@code
@@ -178,10 +177,10 @@ Public Class EntitiesOptions
             Dim EntityForm As New EntityForm(EntityList)
             If EntityForm.ShowDialog = DialogResult.OK Then
                 ' A negative position means no entity was chosen, and no row is added.
-                If EntityForm.EntityPosisiton >= 0 Then
+                If EntityForm.EntityPosition >= 0 Then
                     Dim lvi As New ListViewItem
-                    lvi.Text = EntityList(EntityForm.EntityPosisiton).UserName
-                    lvi.Tag = EntityForm.EntityPosisiton
+                    lvi.Text = EntityList(EntityForm.EntityPosition).UserName
+                    lvi.Tag = EntityForm.EntityPosition
                     lvi.SubItems.Add(EntityForm.LayerName)
                     lvEntityOnLayers.Items.Add(lvi)
 
@@ -199,14 +198,14 @@ Public Class EntitiesOptions
             Dim EntityForm As New EntityForm(EntityList)
             If lvEntityOnLayers.SelectedIndices.Count > 0 Then
                 ' The row's Tag holds its catalogue position, -1 for a type not in the catalogue.
-                EntityForm.EntityPosisiton = CInt(lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0)).Tag)
+                EntityForm.EntityPosition = CInt(lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0)).Tag)
                 EntityForm.LayerName = lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0)).SubItems(1).Text
                 If EntityForm.ShowDialog = DialogResult.OK Then
-                    If EntityForm.EntityPosisiton >= 0 Then
+                    If EntityForm.EntityPosition >= 0 Then
                         With lvEntityOnLayers.Items.Item(lvEntityOnLayers.SelectedIndices(0))
 
-                            .Text = EntityList(EntityForm.EntityPosisiton).UserName
-                            .Tag = EntityForm.EntityPosisiton
+                            .Text = EntityList(EntityForm.EntityPosition).UserName
+                            .Tag = EntityForm.EntityPosition
                             .SubItems(1).Text = EntityForm.LayerName
 
                         End With
@@ -325,16 +324,16 @@ Public Class EntitiesOptions
     Friend Function CheckEntity(EntityName As String) As String
 
         Dim sOut As String = ""
-        Dim Tempstring As String = ""
+        Dim StrippedName As String = ""
         For Each EntityStruct As EntityData In EntityList
 
-            Tempstring = EntityStruct.UserName
+            StrippedName = EntityStruct.UserName
             ' Spaces are removed before comparing, so "Block Reference" matches "BlockReference".
             ' The result is the stripped name, or "" when nothing matches.
-            Tempstring = Tempstring.Replace(" ", "")
+            StrippedName = StrippedName.Replace(" ", "")
 
-            If Tempstring = EntityName Then
-                sOut = Tempstring
+            If StrippedName = EntityName Then
+                sOut = StrippedName
                 Exit For
             End If
         Next

@@ -23,7 +23,7 @@ Friend Class EntityForm
         End Set
     End Property
 
-    Public Property EntityPosisiton() As Integer
+    Public Property EntityPosition() As Integer
         Get
             Return mSelectedItemPos
         End Get

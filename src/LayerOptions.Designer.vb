@@ -45,7 +45,7 @@ Partial Class LayerOptions
         Me.lbFieldValueTypes = New System.Windows.Forms.ListBox()
         Me.grpExceptions = New System.Windows.Forms.GroupBox()
         Me.btnImportExceptions = New System.Windows.Forms.Button()
-        Me.btnExcpetionDelete = New System.Windows.Forms.Button()
+        Me.btnExceptionDelete = New System.Windows.Forms.Button()
         Me.btnExceptionEdit = New System.Windows.Forms.Button()
         Me.btnExceptionNew = New System.Windows.Forms.Button()
         Me.lvwExceptions = New System.Windows.Forms.ListView()
@@ -255,7 +255,7 @@ Partial Class LayerOptions
         Me.grpExceptions.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.grpExceptions.Controls.Add(Me.btnImportExceptions)
-        Me.grpExceptions.Controls.Add(Me.btnExcpetionDelete)
+        Me.grpExceptions.Controls.Add(Me.btnExceptionDelete)
         Me.grpExceptions.Controls.Add(Me.btnExceptionEdit)
         Me.grpExceptions.Controls.Add(Me.btnExceptionNew)
         Me.grpExceptions.Controls.Add(Me.lvwExceptions)
@@ -275,14 +275,14 @@ Partial Class LayerOptions
         Me.btnImportExceptions.Text = "Import"
         Me.btnImportExceptions.UseVisualStyleBackColor = True
         '
-        'btnExcpetionDelete
+        'btnExceptionDelete
         '
-        Me.btnExcpetionDelete.Location = New System.Drawing.Point(220, 86)
-        Me.btnExcpetionDelete.Name = "btnExcpetionDelete"
-        Me.btnExcpetionDelete.Size = New System.Drawing.Size(75, 23)
-        Me.btnExcpetionDelete.TabIndex = 3
-        Me.btnExcpetionDelete.Text = "Delete"
-        Me.btnExcpetionDelete.UseVisualStyleBackColor = True
+        Me.btnExceptionDelete.Location = New System.Drawing.Point(220, 86)
+        Me.btnExceptionDelete.Name = "btnExceptionDelete"
+        Me.btnExceptionDelete.Size = New System.Drawing.Size(75, 23)
+        Me.btnExceptionDelete.TabIndex = 3
+        Me.btnExceptionDelete.Text = "Delete"
+        Me.btnExceptionDelete.UseVisualStyleBackColor = True
         '
         'btnExceptionEdit
         '
@@ -424,7 +424,7 @@ Partial Class LayerOptions
     Friend WithEvents chFVDesc As System.Windows.Forms.ColumnHeader
     Friend WithEvents lbFieldValueTypes As System.Windows.Forms.ListBox
     Friend WithEvents grpExceptions As System.Windows.Forms.GroupBox
-    Friend WithEvents btnExcpetionDelete As System.Windows.Forms.Button
+    Friend WithEvents btnExceptionDelete As System.Windows.Forms.Button
     Friend WithEvents btnExceptionEdit As System.Windows.Forms.Button
     Friend WithEvents btnExceptionNew As System.Windows.Forms.Button
     Friend WithEvents lvwExceptions As System.Windows.Forms.ListView

@@ -19,7 +19,7 @@ Public Class LayerOptions
         btnFieldValueEdit.Enabled = False
         btnFieldValueDelete.Enabled = False
         btnExceptionEdit.Enabled = False
-        btnExcpetionDelete.Enabled = False
+        btnExceptionDelete.Enabled = False
         ClearEdit()
 
     End Sub
@@ -118,7 +118,7 @@ Public Class LayerOptions
         btnImportFieldValues.Enabled = True
         btnExceptionNew.Enabled = True
         btnExceptionEdit.Enabled = False
-        btnExcpetionDelete.Enabled = False
+        btnExceptionDelete.Enabled = False
         btnImportExceptions.Enabled = True
         rbReqEnforce.Enabled = True
         rbReqValidated.Enabled = True
@@ -147,7 +147,7 @@ Public Class LayerOptions
         btnImportFieldValues.Enabled = False
         btnExceptionNew.Enabled = False
         btnExceptionEdit.Enabled = False
-        btnExcpetionDelete.Enabled = False
+        btnExceptionDelete.Enabled = False
         btnImportExceptions.Enabled = False
         rbReqEnforce.Enabled = False
         rbReqValidated.Enabled = False
@@ -192,13 +192,13 @@ Public Class LayerOptions
         FieldLayoutList = New XElement("FieldValueList")
         FieldLayoutList.Add("")
         For Each item As LayerData In mFieldValueList
-            Dim FieldLayout As New XElement("FieldValue")
-            FieldLayout.Add("")
-            FieldLayout.@FVValue = item.FVValue
-            FieldLayout.@FVAlias = item.FVAlias
-            FieldLayout.@FVDescription = item.FVDescription
-            FieldLayout.@FVFieldDef = item.FVFieldDef
-            FieldLayoutList.Add(FieldLayout)
+            Dim FieldValue As New XElement("FieldValue")
+            FieldValue.Add("")
+            FieldValue.@FVValue = item.FVValue
+            FieldValue.@FVAlias = item.FVAlias
+            FieldValue.@FVDescription = item.FVDescription
+            FieldValue.@FVFieldDef = item.FVFieldDef
+            FieldLayoutList.Add(FieldValue)
         Next
         element.Add(FieldLayoutList)
 
@@ -286,7 +286,7 @@ Public Class LayerOptions
         Try
 
             Dim frmFD As New frmFieldDefinition
-            Dim CurFieldName As String = "", PrimAlias As String = ""
+            Dim CurFieldName As String = ""
             Dim CurAlias As String = Me.GetCurrentAliasField
 
             frmFD.CurrentAlias = CurAlias
@@ -370,7 +370,7 @@ Public Class LayerOptions
             btnFieldEdit.Enabled = False
             btnFieldDelete.Enabled = False
             btnExceptionEdit.Enabled = False
-            btnExcpetionDelete.Enabled = False
+            btnExceptionDelete.Enabled = False
 
         Catch ex As Exception
 
@@ -505,14 +505,14 @@ Public Class LayerOptions
 
         End Try
     End Sub
-    Private Sub UpdateFieldName(OldFieldName As String, NewFIeldName As String)
+    Private Sub UpdateFieldName(OldFieldName As String, NewFieldName As String)
         Try
             ' Values are matched to fields by name, so a rename must update FVFieldDef or the
             ' values would drop out of every field's view.
             lvwFieldValues.Items.Clear()
             For Each LayerData As LayerData In mFieldValueList
                 If LayerData.FVFieldDef = OldFieldName Then
-                    LayerData.FVFieldDef = NewFIeldName
+                    LayerData.FVFieldDef = NewFieldName
                 End If
             Next
 
@@ -571,7 +571,7 @@ Public Class LayerOptions
         btnFieldValueEdit.Enabled = False
         btnFieldValueDelete.Enabled = False
         btnExceptionEdit.Enabled = False
-        btnExcpetionDelete.Enabled = False
+        btnExceptionDelete.Enabled = False
 
     End Sub
 
@@ -587,17 +587,17 @@ Public Class LayerOptions
         btnFieldEdit.Enabled = False
         btnFieldDelete.Enabled = False
         btnExceptionEdit.Enabled = False
-        btnExcpetionDelete.Enabled = False
+        btnExceptionDelete.Enabled = False
 
     End Sub
 
     Private Sub lvwExceptions_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lvwExceptions.SelectedIndexChanged
         If lvwExceptions.SelectedIndices.Count > 0 And IcanEdit Then
             btnExceptionEdit.Enabled = True
-            btnExcpetionDelete.Enabled = True
+            btnExceptionDelete.Enabled = True
         Else
             btnExceptionEdit.Enabled = False
-            btnExcpetionDelete.Enabled = False
+            btnExceptionDelete.Enabled = False
         End If
 
         btnExceptionNew.Enabled = IcanEdit
@@ -608,7 +608,7 @@ Public Class LayerOptions
 
     End Sub
 
-    Private Sub btnExcpetionDelete_Click(sender As Object, e As EventArgs) Handles btnExcpetionDelete.Click
+    Private Sub btnExceptionDelete_Click(sender As Object, e As EventArgs) Handles btnExceptionDelete.Click
         Try
             If lvwExceptions.SelectedIndices.Count > 0 Then
                 lvwExceptions.Items.RemoveAt(lvwExceptions.SelectedIndices(0))
@@ -621,10 +621,10 @@ Public Class LayerOptions
 
     Friend Function ContainsName(name As String) As Boolean
         ' Names are compared ignoring case.
-        Return lvwFieldLayout.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.ToLowerInvariant = name.ToLowerInvariant).Select(Function(i) i).Count > 0
+        Return lvwFieldLayout.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.ToLowerInvariant = name.ToLowerInvariant).Count > 0
     End Function
     Friend Function IsExceptionListName(name As String) As Boolean
-        Return lvwExceptions.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.ToLowerInvariant = name.ToLowerInvariant).Select(Function(i) i).Count > 0
+        Return lvwExceptions.Items.Cast(Of ListViewItem).Where(Function(i) i.Text.ToLowerInvariant = name.ToLowerInvariant).Count > 0
     End Function
     Friend Function TotalFieldlength() As Integer
         Dim totLength As Integer = 0

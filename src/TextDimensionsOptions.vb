@@ -44,8 +44,6 @@ Public Class TextDimensionsOptions
         End Get
     End Property
     Public Sub LoadOptions(ByVal options As XElement, ByVal Doc As XDocument, ByVal CanEdit As Boolean) Implements IOptions.LoadOptions
-        Dim iCnt As Integer
-        Dim tName As String
         Dim xattrib As XElement
 
         Try
@@ -81,8 +79,8 @@ Public Class TextDimensionsOptions
             Dim xNames = From xele In Doc.Root.Elements() Where xele.Name = "Options" AndAlso xele.@module = "Title Block" Select xele
 
             For Each xele As XElement In xNames.Elements("Names")
-                For Each xletter As XElement In xele.Elements("Name")
-                    mTitleBlockList.Add(xletter.Value)
+                For Each xname As XElement In xele.Elements("Name")
+                    mTitleBlockList.Add(xname.Value)
                 Next
             Next
             ' Reset first so ScaleAttributeName is "" when no "Drawing Scale" attribute exists.
@@ -164,60 +162,53 @@ Public Class TextDimensionsOptions
 
     End Sub
     Public Function SaveOptions() As XElement Implements IOptions.SaveOptions
-        Dim xTED As XElement
+        Dim xeOptions As XElement
         Dim xele As XElement
         Dim iCnt As Integer
-        Dim xeOptions As XElement
-        Dim xeTextHeights As XElement
+        Dim xeList As XElement
 
         ' Element names here must match those read in LoadOptions, or saved options will not
         ' reload.
-        xTED = New XElement("Options", "")
+        xeOptions = New XElement("Options", "")
 
-        xeTextHeights = New XElement("TextHeights", "")
+        xeList = New XElement("TextHeights", "")
         For iCnt = 0 To lbTextHeights.Items.Count() - 1
             ' Items are written in list order. The list boxes are Sorted, which orders values as
             ' strings, so "10" comes before "2.5".
             xele = New XElement("TextHeight", lbTextHeights.Items(iCnt))
-            xeTextHeights.Add(xele)
+            xeList.Add(xele)
         Next
-        xTED.Add(xeTextHeights)
+        xeOptions.Add(xeList)
 
 
-        xele = New XElement("TextWidths", "")
-        xeTextHeights = xele
+        xeList = New XElement("TextWidths", "")
         For iCnt = 0 To lbTextWidths.Items.Count() - 1
             xele = New XElement("TextWidth", lbTextWidths.Items(iCnt))
-            xeTextHeights.Add(xele)
+            xeList.Add(xele)
         Next
-        xTED.Add(xeTextHeights)
+        xeOptions.Add(xeList)
 
 
-        xele = New XElement("TextStyles", "")
-        xeTextHeights = xele
+        xeList = New XElement("TextStyles", "")
         For iCnt = 0 To lbTextStyles.Items.Count() - 1
             xele = New XElement("TextStyle", lbTextStyles.Items(iCnt))
-            xeTextHeights.Add(xele)
+            xeList.Add(xele)
         Next
-        xTED.Add(xeTextHeights)
+        xeOptions.Add(xeList)
 
 
-        xele = New XElement("TextFonts", "")
-        xeTextHeights = xele
+        xeList = New XElement("TextFonts", "")
         For iCnt = 0 To lbTextFonts.Items.Count() - 1
             xele = New XElement("TextFont", lbTextFonts.Items(iCnt))
-            xeTextHeights.Add(xele)
+            xeList.Add(xele)
         Next
-        xTED.Add(xeTextHeights)
+        xeOptions.Add(xeList)
 
-        SaveOptions = xTED
+        SaveOptions = xeOptions
     End Function
     Public Function SaveAdditionalOptions() As XElement Implements IOptions.SaveAdditionalOptions
-        Dim xTED As XElement
-
         ' Always an empty element. This panel has no additional options.
-        xTED = New XElement("TextDimValues", "")
-        SaveAdditionalOptions = xTED
+        SaveAdditionalOptions = New XElement("TextDimValues", "")
 
     End Function
     Private Sub btnTHNew_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnTHNew.Click
@@ -514,7 +505,6 @@ Public Class TextDimensionsOptions
                 End If
             Next
         Catch ex As Exception
-            Dim msg As String = ex.Message
         End Try
         Return retval
     End Function
@@ -554,7 +544,6 @@ Public Class TextDimensionsOptions
                 End If
             Next
         Catch ex As Exception
-            Dim msg As String = ex.Message
         End Try
         Return retval
     End Function
@@ -650,8 +639,8 @@ Public Class TextDimensionsOptions
 
         Dim sKey As String
         Dim sValue As String
-        Dim vals() As String
-        Dim words() As String
+        Dim headers() As String
+        Dim fields() As String
         Dim icnt As Integer
 
         sKey = ""
@@ -675,20 +664,20 @@ Public Class TextDimensionsOptions
                     ' The first line is a header row. Quotes are removed and names upper-cased, so
                     ' only columns named KEY and VALUE matter. An empty file makes ReadLine return
                     ' Nothing, and the Split throws into the Catch.
-                    vals = sr.ReadLine().Split(","c)
-                    For icnt = 0 To vals.Count() - 1
-                        vals(icnt) = Replace(vals(icnt), """", "")
-                        vals(icnt) = vals(icnt).ToUpper
+                    headers = sr.ReadLine().Split(","c)
+                    For icnt = 0 To headers.Count() - 1
+                        headers(icnt) = Replace(headers(icnt), """", "")
+                        headers(icnt) = headers(icnt).ToUpper
                     Next
 
                     Do Until sr.EndOfStream
-                        words = sr.ReadLine().Split(","c)
+                        fields = sr.ReadLine().Split(","c)
                         ' Loops over the header's column count. A data row with fewer fields
                         ' throws an index error, which fails the import. Splitting is on every
                         ' comma, so a quoted value that contains a comma is split in two.
-                        For icnt = 0 To vals.Count() - 1
-                            sValue = words(icnt).Replace("""", "")
-                            Select Case vals(icnt)
+                        For icnt = 0 To headers.Count() - 1
+                            sValue = fields(icnt).Replace("""", "")
+                            Select Case headers(icnt)
                                 ' sKey carries over between columns and rows. The KEY column must
                                 ' come before VALUE in the header, or each value is filed under
                                 ' the previous row's key.

@@ -30,7 +30,7 @@ Public Class TitleBlockOptions
     Public Sub LoadOptions(ByVal options As System.Xml.Linq.XElement, Doc As XDocument, ByVal CanEdit As Boolean) Implements CcMl.IOptions.LoadOptions
         ' Load options form XML file
         Try
-            Dim attribs As String
+            Dim description As String
             Dim required As String
             Dim matchName As String
 
@@ -49,14 +49,14 @@ Public Class TitleBlockOptions
             ' Attributes
             For Each Container As XElement In options.Elements("Attributes")
                 For Each AttributeElement In Container.Elements("Attribute")
-                    attribs = AttributeElement.@description
+                    description = AttributeElement.@description
                     required = AttributeElement.@required
                     matchName = AttributeElement.@matchName
                     ' Subitem order 1 description, 2 required, 3 matchName must match the columns
                     ' and the indexes used in SaveOptions, cmdEditAttrib and the checking
                     ' functions.
                     Dim item = lstAttributes.Items.Add(AttributeElement.Value)
-                    item.SubItems.Add(attribs)
+                    item.SubItems.Add(description)
                     item.SubItems.Add(required)
                     item.SubItems.Add(matchName)
                 Next
@@ -285,7 +285,6 @@ Public Class TitleBlockOptions
             item.SubItems(3).Text = If(form.MatchDrawingName, "Yes", "No")
         End If
         form.Dispose()
-        item = Nothing
     End Sub
     Private Sub cmdDeleteAttrib_Click(sender As Object, e As EventArgs) Handles cmdDeleteAttrib.Click
         ' Delete an attribute
@@ -315,7 +314,7 @@ Public Class TitleBlockOptions
     ''' </summary>
     Friend Function ContainsName(ByVal name As String) As Boolean
         ' Return true if the list of names contains an item with a given name
-        Return (From i In Me.lstNames.Items.Cast(Of Object)() Where CType(i, ListViewItem).Text.ToLowerInvariant = name.ToLowerInvariant Select i).Count > 0
+        Return (From i In Me.lstNames.Items.Cast(Of ListViewItem)() Where i.Text.ToLowerInvariant = name.ToLowerInvariant Select i).Count > 0
 
     End Function
     ''' <summary>
@@ -324,7 +323,7 @@ Public Class TitleBlockOptions
     Friend Function Attributes() As Dictionary(Of String, String)
         ' Return a list attributes for which we require a value - we initialise all values to ""
         Dim attributeList As New Dictionary(Of String, String)
-        For Each key In (From item In Me.lstAttributes.Items.Cast(Of Object)() Select CType(item, ListViewItem).Text.ToLowerInvariant)
+        For Each key In (From item In Me.lstAttributes.Items.Cast(Of ListViewItem)() Select item.Text.ToLowerInvariant)
             attributeList(key) = ""
         Next
         Return attributeList
