@@ -115,14 +115,14 @@ Public Class FoldersFileOptions
                 End With
                 SaveOptions.Add(XL)
             Next
-            Dim xl1 As XElement = New XElement("Settings")
-            xl1.Add("")
-            With xl1
+            Dim settings As XElement = New XElement("Settings")
+            settings.Add("")
+            With settings
                 ' Trimming means surrounding spaces are never stored. For example " _ " is saved
                 ' as "_", and a separator of just a space is saved as empty.
                 .@Seperator = Me.txtFileNameSeperator.Text.Trim
             End With
-            SaveOptions.Add(xl1)
+            SaveOptions.Add(settings)
             For Each item1 As ListViewItem In lstFilenameVariables.Items
                 Dim XL As XElement = New XElement("FileVariable")
                 XL.Add("")
@@ -294,7 +294,6 @@ Public Class FoldersFileOptions
             Next
 
         Catch ex As Exception
-            Dim s As String = ex.Message
         End Try
         ' If an exception occurs, the parts collected before it are still returned.
         Return FolderElements
@@ -322,7 +321,6 @@ Public Class FoldersFileOptions
             Next
 
         Catch ex As Exception
-            Dim s As String = ex.Message
         End Try
         Return FileElements
     End Function

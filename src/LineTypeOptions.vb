@@ -202,8 +202,8 @@ Public Class LineTypeOptions
     ''' entry must already be upper case; returns False on an empty list.
     ''' </summary>
     Private Function FindEntry(entry As String) As Boolean
-        For Each layername As ListViewItem In lstLineTypes.Items
-            If layername.Text.ToUpper = entry Then
+        For Each row As ListViewItem In lstLineTypes.Items
+            If row.Text.ToUpper = entry Then
                 Return True
             End If
         Next

@@ -575,11 +575,11 @@ Public Class TextDimensionsOptions
     End Function
 
     Friend Function ContainsTitleBlockName(ByVal name As String)
-        Dim fname As String
+        Dim titleBlockName As String
 
-        For Each fname In mTitleBlockList
+        For Each titleBlockName In mTitleBlockList
             ' Title block names are compared without regard to case.
-            If fname.ToLowerInvariant() = name.ToLowerInvariant Then
+            If titleBlockName.ToLowerInvariant() = name.ToLowerInvariant Then
                 Return True
             End If
         Next

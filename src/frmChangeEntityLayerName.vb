@@ -35,18 +35,18 @@ Friend Class frmChangeEntityLayerName
     End Sub
 
     Private Sub btnChange_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChange.Click
-        Dim mTempStr As String
-        Dim mLayerDefExists As Boolean = False
+        Dim definition As String
+        Dim definitionMatches As Boolean = False
 
-        For Each mTempStr In Me.cmbDefinitions.Items
+        For Each definition In Me.cmbDefinitions.Items
             ' Like treats each definition as a pattern, so "A-WALL-01" matches "A-WALL-##". The
             ' trimmed text is tested, the name that NewLayerName returns.
-            If Me.NewLayerName Like mTempStr Then
-                mLayerDefExists = True
+            If Me.NewLayerName Like definition Then
+                definitionMatches = True
             End If
         Next
 
-        If mLayerDefExists = True Then
+        If definitionMatches = True Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
             Me.Close()
             Return

@@ -1,16 +1,16 @@
 Public Class frmChangeText
     ''' <summary>
-    ''' TitleDefs must not be Nothing, and values keep their list order.
+    ''' Values must not be Nothing, and values keep their list order.
     ''' </summary>
-    Public Sub New(Title As String, labelTitle As String, TitleDefs As List(Of String))
+    Public Sub New(Title As String, labelTitle As String, Values As List(Of String))
 
         ' This call is required by the designer.
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
         cmbTextValues.Items.Clear()
-        For Each CTitle As String In TitleDefs
-            cmbTextValues.Items.Add(CTitle)
+        For Each value As String In Values
+            cmbTextValues.Items.Add(value)
         Next
         ' Setting index 0 on an empty list would throw.
         If cmbTextValues.Items.Count > 0 Then
